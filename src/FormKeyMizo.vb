@@ -843,7 +843,7 @@ Public Class FormKeyMizo
     End Sub
 
     Private Sub BtnDispC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispC.Click
-        Dim FrmGraph As New FormGraphCircle
+        Dim FrmGraph As New FormGraphKeyMizo
         If analysis() = False Then Exit Sub
         If (File.Exists(FilePath3) = False) Then
             If English = True Then
@@ -869,7 +869,7 @@ Public Class FormKeyMizo
     End Sub
 
     Private Sub BtnDispA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispA.Click
-        Dim FrmGraph As New FormGraphCircle
+        Dim FrmGraph As New FormGraphKeyMizo
         ' analysis() must succeed first, because it sets both the path and the values ZukeiPlot
         ' draws from.
         If analysis() = False Then Exit Sub
@@ -895,7 +895,7 @@ Public Class FormKeyMizo
     End Sub
 
     Private Sub BtnDispS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispS.Click
-        Dim FrmGraph As New FormGraphCircle
+        Dim FrmGraph As New FormGraphKeyMizo
         If analysis() = False Then Exit Sub
         If (File.Exists(FilePath2) = False) Then
             If English = True Then

@@ -849,7 +849,7 @@ Public Class FormKeyMizoC
     ''' drawn program is whatever is on disk, which may come from older inputs than the outline.
     ''' </summary>
     Private Sub BtnDispC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispC.Click
-        Dim fmc As New FormGraphCircle
+        Dim fmc As New FormGraphKeyMizo
         If analysis() = False Then
             Exit Sub
         End If
@@ -877,7 +877,7 @@ Public Class FormKeyMizoC
     End Sub
 
     Private Sub BtnDispA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispA.Click
-        Dim fmc As New FormGraphCircle
+        Dim fmc As New FormGraphKeyMizo
         If analysis() = False Then
             Exit Sub
         End If
@@ -903,7 +903,7 @@ Public Class FormKeyMizoC
     End Sub
 
     Private Sub BtnDispS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispS.Click
-        Dim fmc As New FormGraphCircle
+        Dim fmc As New FormGraphKeyMizo
         If analysis() = False Then
             Exit Sub
         End If

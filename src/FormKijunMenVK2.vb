@@ -170,7 +170,7 @@ Public Class FormKijunMenVK2
                 PitchX = XWide / cntX
             End If
             If cntX = 1 Then
-                PitchX = YWide
+                PitchX = XWide
             End If
 
             ' 外周の数を求める

@@ -671,7 +671,7 @@ Public Class FormUMizo
     ''' analysis runs first so FilePath3 and the plot parameters match the current fields.
     ''' </summary>
     Private Sub BtnDispC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispC.Click
-        Dim ObjForm As New FormGraphCircle
+        Dim ObjForm As New FormGraphKeyMizo
         If analysis() = True Then
             If System.IO.File.Exists(FilePath3) = False Then 'ファイル名が無い時
                 If English Then
@@ -701,7 +701,7 @@ Public Class FormUMizo
     End Sub
 
     Private Sub BtnDispA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispA.Click
-        Dim ObjForm As New FormGraphCircle
+        Dim ObjForm As New FormGraphKeyMizo
         If analysis() = True Then
             If System.IO.File.Exists(FilePath) = False Then 'ファイル名が無い時
                 If English Then
@@ -728,7 +728,7 @@ Public Class FormUMizo
     End Sub
 
     Private Sub BtnDispS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispS.Click
-        Dim ObjForm As New FormGraphCircle
+        Dim ObjForm As New FormGraphKeyMizo
         If analysis() = True Then
             If System.IO.File.Exists(FilePath2) = False Then
                 If English Then

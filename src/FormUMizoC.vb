@@ -675,7 +675,7 @@ Public Class FormUMizoC
     End Sub
 
     Private Sub BtnDispC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispC.Click
-        Dim frm As New FormGraphCircle()
+        Dim frm As New FormGraphKeyMizo()
         ' analysis runs before the plot so that the paths, depths and slot flags used by ZukeiPlot
         ' are current.
         If analysis() = False Then
@@ -705,7 +705,7 @@ Public Class FormUMizoC
     End Sub
 
     Private Sub BtnDispA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispA.Click
-        Dim frm As New FormGraphCircle()
+        Dim frm As New FormGraphKeyMizo()
         If analysis() = False Then
             Exit Sub
         End If
@@ -733,7 +733,7 @@ Public Class FormUMizoC
     End Sub
 
     Private Sub BtnDispS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispS.Click
-        Dim frm As New FormGraphCircle()
+        Dim frm As New FormGraphKeyMizo()
         If analysis() = False Then
             Exit Sub
         End If

@@ -600,7 +600,7 @@ Public Class FormUMizoCV
     End Sub
 
     Private Sub BtnDispC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispC.Click
-        Dim frmCircle As New FormGraphCircle
+        Dim frmCircle As New FormGraphKeyMizo
 
         ' analysis runs first so the file path and shape values come from the current fields. The
         ' NC file itself is not regenerated.
@@ -622,7 +622,7 @@ Public Class FormUMizoCV
 
     End Sub
     Private Sub BtnDispA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispA.Click
-        Dim frmCircle As New FormGraphCircle
+        Dim frmCircle As New FormGraphKeyMizo
 
         If analysis() Then
 
@@ -643,7 +643,7 @@ Public Class FormUMizoCV
 
     End Sub
     Private Sub BtnDispS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispS.Click
-        Dim frmCircle As New FormGraphCircle
+        Dim frmCircle As New FormGraphKeyMizo
 
         If analysis() Then
 

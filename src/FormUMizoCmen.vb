@@ -720,7 +720,7 @@ Public Class FormUMizoCmen
     'グラフィック描画
     '///////////////////////////////////////////////////////////
     Private Sub BtnDispC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispC.Click
-        Dim frmGraphCircle1 As New FormGraphCircle '処理用ウィンドウのインスタンス
+        Dim frmGraphCircle1 As New FormGraphKeyMizo '処理用ウィンドウのインスタンス
         ' analysis runs first to rebuild FilePath3 and Umizo, which ZukeiPlot uses. The outline
         ' therefore follows the current form values, while ncplot1 reads what is in the file.
         If analysis() = False Then Exit Sub
@@ -745,7 +745,7 @@ Public Class FormUMizoCmen
         frmGraphCircle1.ShowDialog()
     End Sub
     Private Sub BtnDispA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispA.Click
-        Dim frmGraphCircle1 As New FormGraphCircle '処理用ウィンドウのインスタンス
+        Dim frmGraphCircle1 As New FormGraphKeyMizo '処理用ウィンドウのインスタンス
         If analysis() = False Then Exit Sub
         If File.Exists(FilePath) = False Then
             If English Then
@@ -767,7 +767,7 @@ Public Class FormUMizoCmen
         frmGraphCircle1.ShowDialog()
     End Sub
     Private Sub BtnDispS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispS.Click
-        Dim frmGraphCircle1 As New FormGraphCircle '処理用ウィンドウのインスタンス
+        Dim frmGraphCircle1 As New FormGraphKeyMizo '処理用ウィンドウのインスタンス
         If analysis() = False Then Exit Sub
 
         If File.Exists(FilePath2) = False Then

@@ -843,7 +843,7 @@ Public Class FormUMizoCmenC
 
     Private Sub BtnDispC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispC.Click
 
-        Dim FCircle As New FormGraphCircle
+        Dim FCircle As New FormGraphKeyMizo
 
         ' analysis runs first so the plot uses the current form values and FilePath3 matches the
         ' text boxes.
@@ -883,7 +883,7 @@ Public Class FormUMizoCmenC
 
     Private Sub BtnDispA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispA.Click
 
-        Dim FCircle As New FormGraphCircle
+        Dim FCircle As New FormGraphKeyMizo
 
         If analysis() = False Then Exit Sub
 
@@ -919,7 +919,7 @@ Public Class FormUMizoCmenC
 
     Private Sub BtnDispS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispS.Click
 
-        Dim FCircle As New FormGraphCircle
+        Dim FCircle As New FormGraphKeyMizo
 
         If analysis() = False Then Exit Sub
 

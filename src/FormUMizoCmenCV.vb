@@ -768,9 +768,9 @@ Public Class FormUMizoCmenCV
     ''' The check preview uses flag 1, so its outline is drawn at roughing depth.
     ''' </summary>
     Private Sub BtnDispC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispC.Click
-        Dim FormG As FormGraphCircle
+        Dim FormG As FormGraphKeyMizo
 
-        FormG = New FormGraphCircle
+        FormG = New FormGraphKeyMizo
         '       ゼロサプレス処理等
         If analysis() = False Then Exit Sub
         '       ＮＣプログラムの存在を確認 
@@ -800,8 +800,8 @@ Public Class FormUMizoCmenCV
 #End Region
 #Region "荒取りの描画"
     Private Sub BtnDispA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispA.Click
-        Dim FormG As FormGraphCircle
-        FormG = New FormGraphCircle
+        Dim FormG As FormGraphKeyMizo
+        FormG = New FormGraphKeyMizo
         '       ゼロサプレス処理等
         If analysis() = False Then Exit Sub
         '       ＮＣプログラムの存在を確認 
@@ -828,8 +828,8 @@ Public Class FormUMizoCmenCV
 #End Region
 #Region "仕上げの描画"
     Private Sub BtnDispS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispS.Click
-        Dim FormG As FormGraphCircle
-        FormG = New FormGraphCircle
+        Dim FormG As FormGraphKeyMizo
+        FormG = New FormGraphKeyMizo
         '       ゼロサプレス処理等
         If analysis() = False Then Exit Sub
         '       ＮＣプログラムの存在を確認 

@@ -704,7 +704,7 @@ Public Class FormUMizoV
     End Sub
 
     Private Sub BtnDispC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispC.Click
-        Dim fgc As New FormGraphCircle
+        Dim fgc As New FormGraphKeyMizo
         ' analysis returns Boolean; with Option Strict Off, False compares equal to 0.
         If analysis() = 0 Then
             Exit Sub
@@ -737,7 +737,7 @@ Public Class FormUMizoV
     End Sub
 
     Private Sub BtnDispA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispA.Click
-        Dim fgc As New FormGraphCircle
+        Dim fgc As New FormGraphKeyMizo
         If analysis() = 0 Then
             Exit Sub
         End If
@@ -764,7 +764,7 @@ Public Class FormUMizoV
     End Sub
 
     Private Sub BtnDispS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispS.Click
-        Dim fgc As New FormGraphCircle
+        Dim fgc As New FormGraphKeyMizo
         If analysis() = 0 Then
             Exit Sub
         End If

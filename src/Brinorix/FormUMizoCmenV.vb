@@ -806,7 +806,7 @@ Partial Public Class FormUMizoCmenV
     ''' </summary>
     Private Sub BtnDispC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispC.Click
         ' The form is created before validation. It is only shown if the file plots without error.
-        Dim newfrm As New FormGraphCircle
+        Dim newfrm As New FormGraphKeyMizo
 
         If analysis() = False Then
             Return
@@ -837,7 +837,7 @@ Partial Public Class FormUMizoCmenV
 
     End Sub
     Private Sub BtnDispA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispA.Click
-        Dim newfrm As New FormGraphCircle
+        Dim newfrm As New FormGraphKeyMizo
 
         If analysis() = False Then
             Return
@@ -864,7 +864,7 @@ Partial Public Class FormUMizoCmenV
         newfrm.ShowDialog()
     End Sub
     Private Sub BtnDispS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispS.Click
-        Dim newfrm As New FormGraphCircle
+        Dim newfrm As New FormGraphKeyMizo
 
         If analysis() = False Then
             Return
