@@ -1,3 +1,6 @@
+' フォームは1つのスレッドで順に動かす
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' テストの共通部分：メッセージを閉じるタイマー、作業フォルダー
 ''' </summary>
