@@ -1,4 +1,11 @@
 Public Class MainTests
+    Implements IDisposable
+
+    ' テストで書いた .ini を消す
+    Public Sub Dispose() Implements IDisposable.Dispose
+        File.Delete(Path.Combine(Application.StartupPath, "Language.ini"))
+        File.Delete(Path.Combine(Application.StartupPath, "Parameter.ini"))
+    End Sub
 
     ' Teimen.exe の横（Application.StartupPath）に .ini を書いてメイン画面を開く
     Private Function OpenMain(ByVal lang() As String) As FormMain
