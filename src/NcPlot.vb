@@ -29,15 +29,15 @@ Module NcPlot
         Dim k As Integer = 0
         Do While k < s.Length
             Dim c As Char = Char.ToUpper(s(k))
+            If c = " "c Then
+                k += 1
+                Continue Do
+            End If
             Dim j As Integer = k + 1
             Do While j < s.Length AndAlso (Char.IsDigit(s(j)) OrElse s(j) = "."c OrElse s(j) = "-"c OrElse s(j) = "+"c)
                 j += 1
             Loop
             Dim v As Double
-            If c = " "c Then
-                k += 1
-                Continue Do
-            End If
             If Not Double.TryParse(s.Substring(k + 1, j - k - 1), v) Then Return False
             Select Case c
                 Case "G"c
