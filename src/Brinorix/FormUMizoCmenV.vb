@@ -20,8 +20,8 @@ Partial Public Class FormUMizoCmenV
     ''' <summary>
     ''' Validates every input and copies it into the shared fields used by the writers and previews.
     ''' It stops at the first bad value, shows a message in the current language and returns False.
-    ''' CDbl and CInt throw on text that is not a number, so the caller has to handle that
-    ''' exception.
+    ''' CDbl and CInt throw on text that is not a number. That exception is caught here, shown,
+    ''' and returns False.
     ''' </summary>
     Private Function analysis() As Boolean
 
@@ -51,6 +51,7 @@ Partial Public Class FormUMizoCmenV
             Return False
         End If
 
+        Try
         CutAD = CDbl(txtADia.Text)
         CutSD = CDbl(txtSDia.Text)
 
@@ -282,10 +283,19 @@ Partial Public Class FormUMizoCmenV
         FilePath3 = txtDir.Text + "\" + txtFileCheck.Text
 
         Return True
+        Catch ex As System.Exception
+            If English Then
+                MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Error!")
+            Else
+                MsgBox(ex.Message, MsgBoxStyle.OkOnly, "エラー！")
+            End If
+            Return False
+        End Try
     End Function
 
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click
 
+        Dim OldCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Try
 
             If analysis() = False Then
@@ -305,14 +315,15 @@ Partial Public Class FormUMizoCmenV
             End If
 
             '**************************************************************
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
             Dim Sw3 As New StreamWriter(FilePath3)
 
             ' Check program. It plunges once to the roughing depth, stops with M01, then traces
             ' every enabled slot at Z10. This matches the "Z10.0 check" caption.
             Sw3.WriteLine("%")
             Sw3.WriteLine("(U SLOT CHAMFER -VERTICAL ROUGHING CHECK -OFFSET G41)")
-            ' Format follows the current culture, so the decimal mark in the numbers written out
-            ' is the system's.
+            ' Format follows the current culture, which is the invariant culture while the files
+            ' are written, so the decimal mark in the numbers written out is a period.
             Sw3.WriteLine("(WIDTH " + Format(Haba, "0.00") + "  CHAMFER " + Format(Cmen, "0.00") + "  DEPTH " + Format(FukasaA, "0.00") + ")")
             Sw3.WriteLine("(TOOL " + Format(CutAD, "0.00") + " PAI  D" + Format(OfsAD, "0") + ")")
             Sw3.WriteLine("(RAPID MOVE Z HEIGHT " + Format(RapidZ, "0.00") + "  Z DOWN " + Format(ZKirikomi, "0.00") + ")")
@@ -592,9 +603,11 @@ Partial Public Class FormUMizoCmenV
                 MessageBox.Show("完了！", "確認")
             End If
         Catch ex As System.Exception
-            ' This catches failed conversions from analysis as well as file errors. A writer
+            ' This catches file errors. A writer
             ' opened before the error is not closed here.
             MsgBox(ex.Message)
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = OldCulture
         End Try
 
     End Sub
@@ -679,7 +692,7 @@ Partial Public Class FormUMizoCmenV
             ' filled.
             If File.Exists(Curdr & "\UMizoCmenV.ini") Then
 
-                Dim Sr As New StreamReader(Curdr & "\UMizoCmenV.ini")
+                Using Sr As New StreamReader(Curdr & "\UMizoCmenV.ini")
 
                 txtADia.Text = Sr.ReadLine
                 txtAD.Text = Sr.ReadLine
@@ -722,6 +735,7 @@ Partial Public Class FormUMizoCmenV
                 txtFileCheck.Text = Sr.ReadLine
 
                 Sr.Close()
+                End Using
             End If
 
             ' The captions are translated inside the same Try as the ini read. A read failure
@@ -834,6 +848,7 @@ Partial Public Class FormUMizoCmenV
         End If
 
         newfrm.ShowDialog()
+        newfrm.Dispose()
 
     End Sub
     Private Sub BtnDispA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispA.Click
@@ -862,6 +877,7 @@ Partial Public Class FormUMizoCmenV
         End If
 
         newfrm.ShowDialog()
+        newfrm.Dispose()
     End Sub
     Private Sub BtnDispS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispS.Click
         Dim newfrm As New FormGraphKeyMizo
@@ -891,6 +907,7 @@ Partial Public Class FormUMizoCmenV
         End If
 
         newfrm.ShowDialog()
+        newfrm.Dispose()
 
     End Sub
 
@@ -1091,6 +1108,7 @@ Partial Public Class FormUMizoCmenV
         End If
         newfrm.LblFile.Text = txtFileAra.Text
         newfrm.ShowDialog()
+        newfrm.Dispose()
 
     End Sub
     Private Sub BtnTimeS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeS.Click
@@ -1120,6 +1138,7 @@ Partial Public Class FormUMizoCmenV
         newfrm.LblFile.Text = txtFileSiage.Text
 
         newfrm.ShowDialog()
+        newfrm.Dispose()
 
 
     End Sub
