@@ -66,6 +66,7 @@ Public Class FormGraphKeyMizo
     Private Sub ToolDisplay_click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolDisplay.Click
         grp = PictureBox1.CreateGraphics()
         SlidePlot(0)
+        grp.Dispose()
     End Sub
 
     Private Sub SlidePlot(ByVal reset As Integer)
@@ -164,6 +165,7 @@ Public Class FormGraphKeyMizo
         Dim mp(3) As Double
         ' The file is reopened and read on every redraw, including every Paint.
         Ssr = New StreamReader(Curdr & "\File10")   ' ファイルを読み込みモードで開く
+        Try
 
         myPen.Color = Color.Cyan
         myPen.width = 1
@@ -215,7 +217,9 @@ Public Class FormGraphKeyMizo
             End If
         Loop While s IsNot Nothing
 
-        Ssr.Close()  ' ファイルを閉じる
+        Finally
+            Ssr.Close()  ' ファイルを閉じる
+        End Try
     End Sub
 
     Private Sub ToolXY_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolXY.Click
@@ -225,6 +229,7 @@ Public Class FormGraphKeyMizo
         rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics()
         SlidePlot(1)
+        grp.Dispose()
     End Sub
 
 
@@ -237,6 +242,7 @@ Public Class FormGraphKeyMizo
         rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics()
         SlidePlot(1)
+        grp.Dispose()
 
     End Sub
 
@@ -251,6 +257,7 @@ Public Class FormGraphKeyMizo
         rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics()
         SlidePlot(1)
+        grp.Dispose()
 
 
     End Sub
@@ -266,6 +273,7 @@ Public Class FormGraphKeyMizo
         rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics()
         SlidePlot(1)
+        grp.Dispose()
 
     End Sub
 
@@ -279,6 +287,7 @@ Public Class FormGraphKeyMizo
         rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics()
         SlidePlot(1)
+        grp.Dispose()
 
     End Sub
 
@@ -292,6 +301,7 @@ Public Class FormGraphKeyMizo
         rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics()
         SlidePlot(1)
+        grp.Dispose()
 
     End Sub
 
@@ -305,6 +315,7 @@ Public Class FormGraphKeyMizo
         rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics()
         SlidePlot(1)
+        grp.Dispose()
 
     End Sub
 
@@ -318,6 +329,7 @@ Public Class FormGraphKeyMizo
         rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics()
         SlidePlot(1)
+        grp.Dispose()
 
     End Sub
 
@@ -331,6 +343,7 @@ Public Class FormGraphKeyMizo
         rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics()
         SlidePlot(1)
+        grp.Dispose()
 
     End Sub
 
@@ -346,6 +359,7 @@ Public Class FormGraphKeyMizo
 
         grp = PictureBox1.CreateGraphics()
         SlidePlot(0)
+        grp.Dispose()
 
     End Sub
 
@@ -358,6 +372,7 @@ Public Class FormGraphKeyMizo
 
         grp = PictureBox1.CreateGraphics()
         SlidePlot(0)
+        grp.Dispose()
 
 
     End Sub
@@ -371,6 +386,7 @@ Public Class FormGraphKeyMizo
 
         grp = PictureBox1.CreateGraphics()
         SlidePlot(0)
+        grp.Dispose()
 
     End Sub
 
@@ -394,6 +410,7 @@ Public Class FormGraphKeyMizo
 
         grp = PictureBox1.CreateGraphics()
         SlidePlot(0)
+        grp.Dispose()
 
     End Sub
 
@@ -410,6 +427,7 @@ Public Class FormGraphKeyMizo
         Dim ctrl As Control = DirectCast(sender, Control)
         'フォーム上のX座標とY座標を取得
         startPoint = ctrl.PointToScreen(New Point(e.X, e.Y))
+        endPoint = New Point(0, 0)
 
     End Sub
 
@@ -511,8 +529,8 @@ Public Class FormGraphKeyMizo
             Dim Pcent As Integer = Pwidth / 2   ' 座標変換のときに要る
             Dim Pmid As Integer = Pheight / 2  ' 座標変換のときに要る
             Dim xScale, yScale, New_Scale As Double
-            xScale = (Pos2.X - Pos1.X) / Pwidth   ' xスケール
-            yScale = (Pos2.Y - Pos1.Y) / Pheight   ' y
+            xScale = Math.Abs(Pos2.X - Pos1.X) / Pwidth   ' xスケール
+            yScale = Math.Abs(Pos2.Y - Pos1.Y) / Pheight   ' y
 
             If (xScale > yScale) Then
                 New_Scale = xScale
@@ -541,6 +559,7 @@ Public Class FormGraphKeyMizo
             yp = Pmid + yPos2 * Scal
             grp = PictureBox1.CreateGraphics()
             SlidePlot(0)
+            grp.Dispose()
 
             startPoint = New Point(0, 0)
             endPoint = New Point(0, 0)
