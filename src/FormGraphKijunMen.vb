@@ -48,6 +48,7 @@ Public Class FormGraphKijunMen
 ByVal e As System.EventArgs) Handles ToolDisplay.Click
         grp = PictureBox1.CreateGraphics
         SlidePlot(0)
+        grp.Dispose()
     End Sub
 
     ''' <summary>
@@ -153,6 +154,7 @@ ByVal e As System.EventArgs) Handles ToolDisplay.Click
         ' File10 holds pairs of lines: a code, then space-separated numbers. Reading stops at end
         ' of file or code -9999. A non-numeric code or empty field throws, and SlidePlot shows the
         ' message.
+        Try
         Do
             linekk = Ssr.ReadLine()
             If linekk Is Nothing Then
@@ -185,7 +187,9 @@ ByVal e As System.EventArgs) Handles ToolDisplay.Click
                 dspArc(pts)
             End If
         Loop Until linekk Is Nothing
-        Ssr.Close()
+        Finally
+            Ssr.Close()
+        End Try
     End Sub
 
     Private Sub ToolXY_Click(ByVal sender As System.Object, _
@@ -195,6 +199,7 @@ ByVal e As System.EventArgs) Handles ToolDisplay.Click
         rot3dp(ia, angL)                          ' ３面図とする      矢頭副と左頭副交換 2011.08.24
         grp = PictureBox1.CreateGraphics
         SlidePlot(1)                             ' 同一変更点多数あり
+        grp.Dispose()
     End Sub
     Private Sub ToolXZ_Click(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles ToolXZ.Click
@@ -209,6 +214,7 @@ ByVal e As System.EventArgs) Handles ToolDisplay.Click
         grp = PictureBox1.CreateGraphics
 
         SlidePlot(1)                             ' 同一変更点多数あり
+        grp.Dispose()
     End Sub
     Private Sub ToolYZ_Click(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles ToolYZ.Click
@@ -222,6 +228,7 @@ ByVal e As System.EventArgs) Handles ToolDisplay.Click
         grp = PictureBox1.CreateGraphics
 
         SlidePlot(1)                             ' 同一変更点多数あり
+        grp.Dispose()
     End Sub
     Private Sub ToolView1_Click(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles ToolView1.Click
@@ -234,6 +241,7 @@ ByVal e As System.EventArgs) Handles ToolDisplay.Click
         rot3dp(ia, angL)                          ' ２面図とする      矢頭副と左頭副交換 2011.08.24
         grp = PictureBox1.CreateGraphics
         SlidePlot(1)                             ' 同一変更点多数あり
+        grp.Dispose()
     End Sub
 
     Private Sub ToolView1a_Click(ByVal sender As System.Object, _
@@ -247,6 +255,7 @@ ByVal e As System.EventArgs) Handles ToolDisplay.Click
         rot3dp(ia, angL)                          ' ２面図とする      矢頭副と左頭副交換 2011.08.24
         grp = PictureBox1.CreateGraphics
         SlidePlot(1)                             ' 同一変更点多数あり
+        grp.Dispose()
     End Sub
 
     Private Sub ToolView2_Click(ByVal sender As System.Object, _
@@ -260,6 +269,7 @@ ByVal e As System.EventArgs) Handles ToolDisplay.Click
         rot3dp(ia, angL)                          ' ２面図とする      矢頭副と左頭副交換 2011.08.24
         grp = PictureBox1.CreateGraphics
         SlidePlot(1)                             ' 同一変更点多数あり
+        grp.Dispose()
     End Sub
 
     Private Sub ToolView3_Click(ByVal sender As System.Object, _
@@ -273,6 +283,7 @@ ByVal e As System.EventArgs) Handles ToolDisplay.Click
         rot3dp(ia, angL)                          ' ２面図とする      矢頭副と左頭副交換 2011.08.24
         grp = PictureBox1.CreateGraphics
         SlidePlot(1)                             ' 同一変更点多数あり
+        grp.Dispose()
     End Sub
 
     Private Sub ToolView3a_Click(ByVal sender As System.Object, _
@@ -286,6 +297,7 @@ ByVal e As System.EventArgs) Handles ToolDisplay.Click
         rot3dp(ia, angL)                          ' ２面図とする      矢頭副と左頭副交換 2011.08.24
         grp = PictureBox1.CreateGraphics
         SlidePlot(1)                             ' 同一変更点多数あり
+        grp.Dispose()
     End Sub
 
     Private Sub ToolView4_Click(ByVal sender As System.Object, _
@@ -299,6 +311,7 @@ ByVal e As System.EventArgs) Handles ToolDisplay.Click
         rot3dp(ia, angL)                          ' ２面図とする      矢頭副と左頭副交換 2011.08.24
         grp = PictureBox1.CreateGraphics
         SlidePlot(1)                             ' 同一変更点多数あり
+        grp.Dispose()
     End Sub
 
     Private Sub ToolBtnCarline_Click(ByVal sender As System.Object, _
@@ -311,6 +324,7 @@ ByVal e As System.EventArgs) Handles ToolDisplay.Click
         End If
         grp = PictureBox1.CreateGraphics
         SlidePlot(0)
+        grp.Dispose()
     End Sub
 
     Private Sub ToolBtnCentLine_Click(ByVal sender As System.Object, _
@@ -322,6 +336,7 @@ ByVal e As System.EventArgs) Handles ToolBtnCentLine.Click
         End If
         grp = PictureBox1.CreateGraphics
         SlidePlot(0)
+        grp.Dispose()
     End Sub
 
     Private Sub ToolBtnAxis_Click(ByVal sender As System.Object, _
@@ -333,6 +348,7 @@ ByVal e As System.EventArgs) Handles ToolBtnAxis.Click
         End If
         grp = PictureBox1.CreateGraphics
         SlidePlot(0)
+        grp.Dispose()
 
     End Sub
 
@@ -358,6 +374,7 @@ ByVal e As System.EventArgs) Handles ToolBtnCir.Click
         End If
         grp = PictureBox1.CreateGraphics
         SlidePlot(0)
+        grp.Dispose()
     End Sub
     Private Sub PictureBox1_MouseDown(ByVal sender As System.Object, _
 ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseDown
@@ -367,6 +384,7 @@ ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseDown
         Dim ctrl As Control = CType(sender, Control)
         ' Start is stored for every button, but only a left press sets isDrag.
         startPoint = ctrl.PointToScreen(New Point(e.X, e.Y))
+        endPoint = startPoint
     End Sub
 
     Private Sub PictureBox1_MouseMove(ByVal sender As System.Object, _
@@ -430,8 +448,8 @@ ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseUp
             Pheight = PictureBox1.Height
             Pcpx = CInt(Pwidth / 2)
             Pcpy = CInt(Pheight / 2)
-            Ratiox = CDbl(Pos2.X - Pos1.X) / CDbl(Pwidth)
-            Ratioy = CDbl(Pos2.Y - Pos1.Y) / CDbl(Pheight)
+            Ratiox = Math.Abs(CDbl(Pos2.X - Pos1.X)) / CDbl(Pwidth)
+            Ratioy = Math.Abs(CDbl(Pos2.Y - Pos1.Y)) / CDbl(Pheight)
             If Ratiox > Ratioy Then
                 Ratio = Ratiox
             Else
@@ -450,6 +468,7 @@ ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseUp
             yp = Pcpy + ydn * Scal
             grp = PictureBox1.CreateGraphics
             SlidePlot(0)
+            grp.Dispose()
 
             ' A (0,0) point marks "no drag", so the early exits above skip a zoom after this
             ' reset.
