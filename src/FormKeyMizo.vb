@@ -28,6 +28,7 @@ Public Class FormKeyMizo
             Return False
         End If
 
+        Try
         CutAD = txtADia.Text
         CutSD = txtSDia.Text
         If (CutAD <= 0 Or CutSD <= 0) Then
@@ -264,12 +265,17 @@ Public Class FormKeyMizo
         FilePath = txtDir.Text & "\" & txtFileAra.Text
         FilePath2 = txtDir.Text & "\" & txtFileSiage.Text
         FilePath3 = txtDir.Text & "\" & txtFileCheck.Text
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return False
+        End Try
 
         Return True
     End Function
 
     Private Sub btnExe_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnExe.Click
 
+        Dim OldCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Try
             If analysis() = False Then
                 Exit Sub
@@ -292,6 +298,7 @@ Public Class FormKeyMizo
             '*************************************************
             '           荒取り・仕上げチェック表示用
             '*************************************************
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
             Dim FileW As New StreamWriter(FilePath3)
 
             FileW.WriteLine("%")
@@ -660,6 +667,8 @@ Public Class FormKeyMizo
             ' the earlier files already written.
             MsgBox(ex.Message)
             Exit Sub
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = OldCulture
         End Try
 
     End Sub
@@ -737,7 +746,7 @@ Public Class FormKeyMizo
             ' If the ini file is missing, the boxes keep their designer defaults and neither G92
             ' radio button is checked. In that case analysis() treats G92 as off.
             If (File.Exists(Curdr & "\KeyMizo.ini")) Then
-                Dim fr As New StreamReader(Curdr & "\KeyMizo.ini")
+                Using fr As New StreamReader(Curdr & "\KeyMizo.ini")
                 txtADia.Text = fr.ReadLine
                 txtAD.Text = fr.ReadLine
                 txtZKirikomi.Text = fr.ReadLine
@@ -777,6 +786,7 @@ Public Class FormKeyMizo
                 txtFileCheck.Text = fr.ReadLine
 
                 fr.Close()
+                End Using
             End If
 
             If English = True Then
@@ -866,6 +876,7 @@ Public Class FormKeyMizo
             Exit Sub
         End If
         FrmGraph.ShowDialog()
+        FrmGraph.Dispose()
     End Sub
 
     Private Sub BtnDispA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispA.Click
@@ -892,6 +903,7 @@ Public Class FormKeyMizo
             Exit Sub
         End If
         FrmGraph.ShowDialog()
+        FrmGraph.Dispose()
     End Sub
 
     Private Sub BtnDispS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispS.Click
@@ -916,6 +928,7 @@ Public Class FormKeyMizo
             Exit Sub
         End If
         FrmGraph.ShowDialog()
+        FrmGraph.Dispose()
     End Sub
 
     ''' <summary>
@@ -1092,6 +1105,7 @@ Public Class FormKeyMizo
         End If
         FrmTime.LblFile.Text = txtFileAra.Text
         FrmTime.ShowDialog()
+        FrmTime.Dispose()
     End Sub
 
     Private Sub BtnTimeS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeS.Click
@@ -1117,6 +1131,7 @@ Public Class FormKeyMizo
         End If
         FrmTime.LblFile.Text = txtFileSiage.Text
         FrmTime.ShowDialog()
+        FrmTime.Dispose()
     End Sub
 
 End Class
