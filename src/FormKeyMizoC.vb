@@ -17,7 +17,7 @@ Public Class FormKeyMizoC
     ''' values.
     ''' </summary>
     Private Function analysis() As Boolean
-
+        Try
 
         ' Every box except the eight coordinate boxes must be filled before any value is
         ' converted. A coordinate box may stay empty, which switches its segment off.
@@ -269,7 +269,10 @@ Public Class FormKeyMizoC
         FilePath2 = txtDir.Text & "\" & txtFileSiage.Text
         FilePath3 = txtDir.Text & "\" & txtFileCheck.Text
         Return True
-
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return False
+        End Try
     End Function
 
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click
@@ -278,6 +281,7 @@ Public Class FormKeyMizoC
         Dim j As Integer
         Dim i As Integer
 
+        Dim OldCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Try
 
             If analysis() = False Then
@@ -301,6 +305,7 @@ Public Class FormKeyMizoC
 
             ' The files are written in the order check, roughing, finishing. An exception stops at
             ' the file being written, and any later file keeps its old contents.
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
             Dim sw As New StreamWriter(FilePath3)   'チェックファイルの作成
             sw.WriteLine("%")
             sw.WriteLine("(KEYWAY ROUGHING CHECK -TOOL CENTER)")
@@ -651,6 +656,8 @@ Public Class FormKeyMizoC
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = OldCulture
         End Try
     End Sub
 
@@ -738,7 +745,7 @@ Public Class FormKeyMizoC
         Try
             ' With no ini, the boxes stay empty and neither radio button is checked.
             If File.Exists(Curdr & "\KeyMizoC.ini") Then
-                Dim sr As New StreamReader(Curdr & "\KeyMizoC.ini")
+                Using sr As New StreamReader(Curdr & "\KeyMizoC.ini")
                 txtADia.Text = sr.ReadLine()
                 txtAD.Text = sr.ReadLine()
                 txtZKirikomi.Text = sr.ReadLine()
@@ -776,6 +783,7 @@ Public Class FormKeyMizoC
                 txtFileSiage.Text = sr.ReadLine()
                 txtFileCheck.Text = sr.ReadLine()
                 sr.Close()
+                End Using
             End If
 
             ' The English labels are set inside the same Try, so they are skipped when reading the
@@ -874,6 +882,7 @@ Public Class FormKeyMizoC
             Exit Sub
         End If
         fmc.ShowDialog()
+        fmc.Dispose()
     End Sub
 
     Private Sub BtnDispA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispA.Click
@@ -899,6 +908,7 @@ Public Class FormKeyMizoC
             Exit Sub
         End If
         fmc.ShowDialog()
+        fmc.Dispose()
 
     End Sub
 
@@ -925,6 +935,7 @@ Public Class FormKeyMizoC
             Exit Sub
         End If
         fmc.ShowDialog()
+        fmc.Dispose()
     End Sub
 
 
@@ -1106,6 +1117,7 @@ Public Class FormKeyMizoC
 
         fmnc.LblFile.Text = txtFileAra.Text
         fmnc.ShowDialog()
+        fmnc.Dispose()
     End Sub
 
     ''' <summary>
@@ -1138,6 +1150,7 @@ Public Class FormKeyMizoC
 
         fmnc.LblFile.Text = txtFileSiage.Text
         fmnc.ShowDialog()
+        fmnc.Dispose()
     End Sub
 
 End Class
