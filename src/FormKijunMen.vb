@@ -11,6 +11,7 @@ Public Class FormKijunMen
     ''' with 0, CutList and ListNo keep whatever was last read.
     ''' </summary>
     Private Function analysis(ByVal chk As Integer) As Boolean
+        Try
         '＊＊＊　入力されたデーターの文法（シンタックス）をチェック　＊＊＊
         '(確認/荒取り/仕上げでのコード共通部分)
         If txtZrapid.Text = "" Or _
@@ -164,6 +165,11 @@ Public Class FormKijunMen
 
         Return True
 
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return False
+        End Try
+
     End Function
 
     ''' <summary>
@@ -172,6 +178,7 @@ Public Class FormKijunMen
     ''' </summary>
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click
         '-------- ボタン　実   行 --------
+        Dim OldCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Try
 
             If Not analysis(1) Then
@@ -225,9 +232,18 @@ Public Class FormKijunMen
                     Exit For
                 End If
             Next
+            If TorisiroIchi = 0 Then
+                If English Then
+                    MsgBox("No Cutting Height is below the Cutting Volume.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("取り代より低い切削高さがリストにありません。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                Exit Sub
+            End If
 
             ' Shows the Y interval actually used, which can differ from the entered Pich.
             Label29.Text = Format(YPich, "0.000")
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
 
             Dim UpDown As Integer
             ' A comment line listing the Z levels that will be cut, e.g. "( Z5.0 Z3.0 Z1.0 )".
@@ -410,6 +426,8 @@ Public Class FormKijunMen
 
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = OldCulture
         End Try
 
     End Sub
@@ -435,6 +453,20 @@ Public Class FormKijunMen
                             ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         '-------- Form 閉じる
         Try
+            ' The list is re-read from the text box, up to the first blank line, so the saved list
+            ' matches what is on screen even if it was never checked.
+            ListNo = 0
+            MultiList = txtList.Lines
+            Dim mStr As String
+            For Each mStr In MultiList
+                If Trim(mStr) = "" Then
+                    Exit For
+                Else
+                    ListNo += 1
+                    CutList(ListNo) = Trim(mStr)
+                End If
+            Next
+
             Dim cutfile As New StreamWriter(Curdr & "\" & "KijunMen.ini")
             cutfile.WriteLine(txtDia.Text)
             cutfile.WriteLine(txtPich.Text)
@@ -459,20 +491,6 @@ Public Class FormKijunMen
             cutfile.WriteLine(txtFileAra.Text)
             cutfile.WriteLine(txtFileSiage.Text)
             cutfile.WriteLine(txtFileCheck.Text)
-
-            ' The list is re-read from the text box, up to the first blank line, so the saved list
-            ' matches what is on screen even if it was never checked.
-            ListNo = 0
-            MultiList = txtList.Lines
-            Dim mStr As String
-            For Each mStr In MultiList
-                If Trim(mStr) = "" Then
-                    Exit For
-                Else
-                    ListNo += 1
-                    CutList(ListNo) = Trim(mStr)
-                End If
-            Next
 
             ' The count line comes before the heights, so the loader knows how many lines to read.
             cutfile.WriteLine(ListNo)
@@ -507,7 +525,7 @@ Public Class FormKijunMen
         Try
             ' With no ini file, the fields keep their designer defaults.
             If File.Exists(Curdr & "\" & "KijunMen.ini") Then
-                Dim fileV As New StreamReader(Curdr & "\" & "KijunMen.ini")
+                Using fileV As New StreamReader(Curdr & "\" & "KijunMen.ini")
 
                 txtDia.Text = fileV.ReadLine
                 txtPich.Text = fileV.ReadLine
@@ -550,6 +568,7 @@ Public Class FormKijunMen
                     End If
                 Next
                 fileV.Close()
+                End Using
             End If
 
             ' English mode only relabels the controls; no values change.
@@ -640,6 +659,7 @@ Public Class FormKijunMen
         End If
 
         frmG92.ShowDialog()
+        frmG92.Dispose()
     End Sub
 
     Private Sub BtnDispA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispA.Click
@@ -669,6 +689,7 @@ Public Class FormKijunMen
         End If
 
         frmG92.ShowDialog()
+        frmG92.Dispose()
     End Sub
 
     Private Sub BtnDispS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispS.Click
@@ -698,6 +719,7 @@ Public Class FormKijunMen
         End If
 
         frmG92.ShowDialog()
+        frmG92.Dispose()
     End Sub
 
     ''' <summary>
@@ -715,12 +737,16 @@ Public Class FormKijunMen
     End Sub
 
     Private Sub btnList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnList.Click
-        chkList()
+        Try
+            chkList()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     ''' <summary>
     ''' Reads the height list into CutList (1-based) and ListNo, stopping at the first blank line.
-    ''' The list must be strictly descending, with no negative entries after the first.
+    ''' The list must be strictly descending, with no negative entries.
     ''' </summary>
     Private Function chkList() As Boolean
         Dim TorisiroIchi As Integer
@@ -750,8 +776,8 @@ Public Class FormKijunMen
         End If
 
         ' Equal neighbours also fail, because each level must be lower than the one before it.
-        For TorisiroIchi = 1 To ListNo - 1
-            If CutList(TorisiroIchi) <= CutList(TorisiroIchi + 1) Or CutList(TorisiroIchi + 1) < 0 Then
+        For TorisiroIchi = 1 To ListNo
+            If (TorisiroIchi < ListNo AndAlso CutList(TorisiroIchi) <= CutList(TorisiroIchi + 1)) Or CutList(TorisiroIchi) < 0 Then
                 If English Then
                     MsgBox("Cutting Height List need to Decrese, and No same Line, no Minus value.")
                 Else
@@ -853,6 +879,7 @@ Public Class FormKijunMen
         ' Shows which roughing file the time estimate belongs to.
         frmTime.LblFile.Text = txtFileAra.Text
         frmTime.ShowDialog()
+        frmTime.Dispose()
     End Sub
 
     Private Sub BtnTimeS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeS.Click
@@ -885,6 +912,7 @@ Public Class FormKijunMen
 
         frmTime.LblFile.Text = txtFileSiage.Text
         frmTime.ShowDialog()
+        frmTime.Dispose()
     End Sub
 
 End Class
