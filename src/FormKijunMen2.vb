@@ -32,6 +32,7 @@ Public Class FormKijunMen2
             Return False
         End If
 
+        Try
         CutterD = txtDia.Text
         If CutterD <= 0 Then
             If English = True Then
@@ -114,6 +115,10 @@ Public Class FormKijunMen2
             Return False
         End If
         YWide = Ymax - Ymin
+        Catch ex As Exception
+            MsgBox(ex.Message, vbOKOnly, "Error!")
+            Return False
+        End Try
 
         If RdoBtnYes.Checked = True Then
             G92 = 1
@@ -160,6 +165,7 @@ Public Class FormKijunMen2
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles btnExe.Click
 
+        Dim OldCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Try
 
             If analysis(1) = False Then
@@ -220,9 +226,18 @@ Public Class FormKijunMen2
                     Exit For
                 End If
             Next kk
+            If lev = 0 Then
+                If English = True Then
+                    MsgBox("There is no Cutting Height below Cutting Volume.", vbOKOnly, "Error!")
+                Else
+                    MsgBox("取り代より低い切削高さがありません。", vbOKOnly, "エラー！")
+                End If
+                Exit Sub
+            End If
 
             ' This shows the actual interval, which can be smaller than the standard pitch.
             Label29.Text = Format(RekX, "0.000")
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
 
             ' The cut heights are written into each program as a comment line.
             Kohojiku1 = "("
@@ -464,6 +479,8 @@ Public Class FormKijunMen2
 
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = OldCulture
         End Try
 
     End Sub
@@ -492,6 +509,18 @@ Public Class FormKijunMen2
             Dim Kugiri As String
             Dim i As Integer
             Dim Line As String
+
+            ' The list is parsed again from the text box, so edits are saved even if START was
+            ' never pressed. Lines after a blank line are dropped.
+            ListNo = 0
+            MultiList = txtList.Lines
+            For Each Line In MultiList
+                If Trim(Line) = "" Then
+                    Exit For
+                End If
+                ListNo = ListNo + 1
+                CutList(ListNo) = Trim(Line)
+            Next
 
             ' The ini lines are written in a fixed order that the Load handler reads back line by
             ' line. Any field added or moved must change both places the same way.
@@ -542,19 +571,6 @@ Public Class FormKijunMen2
             Kugiri = txtFileCheck.Text
             fwa.WriteLine(Kugiri)
 
-
-            ' The list is parsed again from the text box, so edits are saved even if START was
-            ' never pressed. Lines after a blank line are dropped.
-            ListNo = 0
-            MultiList = txtList.Lines
-            For Each Line In MultiList
-                If Trim(Line) = "" Then
-                    Exit For
-                End If
-                ListNo = ListNo + 1
-                CutList(ListNo) = Trim(Line)
-            Next
-
             ' A count line comes first, and Load reads exactly that many heights after it.
             fwa.WriteLine(ListNo)
             For i = 1 To ListNo
@@ -589,7 +605,7 @@ Public Class FormKijunMen2
                 Dim Kugiri As String
                 Dim i As Integer
                 Kugiri = Curdr & "\KijunMen2.ini"
-                Dim fr As New StreamReader(Kugiri)
+                Using fr As New StreamReader(Kugiri)
 
                 txtDia.Text = fr.ReadLine()
                 txtPich.Text = fr.ReadLine()
@@ -628,6 +644,7 @@ Public Class FormKijunMen2
 
                 Next i
                 fr.Close()
+                End Using
             End If
 
 
@@ -723,6 +740,7 @@ Public Class FormKijunMen2
         End If
 
         Call form2.ShowDialog()
+        form2.Dispose()
 
     End Sub
 
@@ -751,6 +769,7 @@ Public Class FormKijunMen2
         End If
 
         Call form2.ShowDialog()
+        form2.Dispose()
 
     End Sub
 
@@ -779,6 +798,7 @@ Public Class FormKijunMen2
         End If
 
         Call form2.ShowDialog()
+        form2.Dispose()
 
     End Sub
 
@@ -800,7 +820,11 @@ Public Class FormKijunMen2
 
     Private Sub btnList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles btnList.Click
-        chkList()
+        Try
+            chkList()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Function chkList() As Boolean
@@ -831,11 +855,10 @@ Public Class FormKijunMen2
             End If
         End If
 
-        ' The test on <= also rejects equal heights. With two or more entries the first needs no
-        ' sign test, since it must be above the second.
-        For i = 1 To ListNo - 1
-            If CutList(i) <= CutList(i + 1) Or _
-                CutList(i + 1) < 0 Then
+        ' The test on <= also rejects equal heights.
+        For i = 1 To ListNo
+            If (i < ListNo AndAlso CutList(i) <= CutList(i + 1)) Or _
+                CutList(i) < 0 Then
                 If English = True Then
                     MsgBox("Cutting Height List need to Decrese, and No same Line, no Minus value.")
                 Else
@@ -945,6 +968,7 @@ Public Class FormKijunMen2
         End If
         form2.LblFile.Text = txtFileAra.Text
         Call form2.ShowDialog()
+        form2.Dispose()
 
     End Sub
 
@@ -975,6 +999,7 @@ Public Class FormKijunMen2
         End If
         form2.LblFile.Text = txtFileSiage.Text
         Call form2.ShowDialog()
+        form2.Dispose()
 
     End Sub
 
