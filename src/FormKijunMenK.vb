@@ -111,7 +111,17 @@ Public Class FormKijunMenK
 
     End Function
 
+    Private Function analysisSafe(ByVal chk As Integer) As Boolean
+        Try
+            Return analysis(chk)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return False
+        End Try
+    End Function
+
     Private Sub btnExe_Click(sender As Object, e As EventArgs) Handles btnExe.Click
+        Dim OldCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Try
             If Not analysis(1) Then Exit Sub
             ' One prompt covers all three files, and OK overwrites every one of them.
@@ -152,8 +162,17 @@ Public Class FormKijunMenK
                     Exit For
                 End If
             Next
+            If mj = 0 Then
+                If English Then
+                    MsgBox("There is no Cutting Height below the Cutting Volume.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("取り代より低い切削高さがありません。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                Exit Sub
+            End If
             ' Shows the pitch actually used, which can differ from the entered Pich.
             Label29.Text = Format(dy, "0.000")
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
             ' This header comment lists the heights actually cut, with one decimal each, for
             ' example "( Z5.0 Z3.0 Z1.0 )".
             Dim s As String = "("
@@ -325,6 +344,8 @@ Public Class FormKijunMenK
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = OldCulture
         End Try
     End Sub
 
@@ -344,6 +365,15 @@ Public Class FormKijunMenK
             Dim i As Integer, s As String
             ' The line order here must match the reads in FormSlide_Load. The height list goes
             ' last, preceded by its count.
+            ' The list is parsed again from the text box, so text that was never checked is saved
+            ' as well. Parsing stops at the first blank line.
+            ListNo = 0
+            MultiList = txtList.Lines
+            For Each s In MultiList
+                If Trim(s) = "" Then Exit For
+                ListNo = ListNo + 1
+                CutList(ListNo) = Trim(s)
+            Next
             Dim sw As New System.IO.StreamWriter(Curdr & "\KijunMenK.ini")
             sw.WriteLine(txtDia.Text)
             sw.WriteLine(txtPich.Text)
@@ -367,15 +397,6 @@ Public Class FormKijunMenK
             sw.WriteLine(txtFileAra.Text)
             sw.WriteLine(txtFileSiage.Text)
             sw.WriteLine(txtFileCheck.Text)
-            ' The list is parsed again from the text box, so text that was never checked is saved
-            ' as well. Parsing stops at the first blank line.
-            ListNo = 0
-            MultiList = txtList.Lines
-            For Each s In MultiList
-                If Trim(s) = "" Then Exit For
-                ListNo = ListNo + 1
-                CutList(ListNo) = Trim(s)
-            Next
             sw.WriteLine(ListNo)
             For i = 1 To ListNo
                 s = CutList(i).ToString
@@ -397,7 +418,7 @@ Public Class FormKijunMenK
         Try
             If System.IO.File.Exists(Curdr & "\KijunMenK.ini") Then
                 Dim i As Integer, s As String
-                Dim sr As New System.IO.StreamReader(Curdr & "\KijunMenK.ini")
+                Using sr As New System.IO.StreamReader(Curdr & "\KijunMenK.ini")
                 txtDia.Text = sr.ReadLine
                 txtPich.Text = sr.ReadLine
                 txtMaxPich.Text = sr.ReadLine
@@ -435,6 +456,7 @@ Public Class FormKijunMenK
                     End If
                 Next i
                 sr.Close()
+                End Using
             End If
             If English Then
                 Text = "BASE PLANE 2 WAY CUTTING  -------- Tool basis --------- << Horizontal >>"
@@ -489,7 +511,7 @@ Public Class FormKijunMenK
 
     Private Sub BtnDispC_Click(sender As Object, e As EventArgs) Handles BtnDispC.Click
         Dim Frm As New FormGraphKeyMizo
-        If Not analysis(0) Then Exit Sub
+        If Not analysisSafe(0) Then Exit Sub
         If Not System.IO.File.Exists(FilePath3) Then
             If English Then
                 MessageBox.Show("There is no Check NC file.", "Confirmation") : Exit Sub
@@ -508,10 +530,11 @@ Public Class FormKijunMenK
             End If
         End If
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
     Private Sub BtnDispA_Click(sender As Object, e As EventArgs) Handles BtnDispA.Click
         Dim Frm As New FormGraphKeyMizo
-        If Not analysis(0) Then Exit Sub
+        If Not analysisSafe(0) Then Exit Sub
         If Not System.IO.File.Exists(FilePath) Then
             If English Then
                 MessageBox.Show("There is no Roughing NC file.", "Confirmation") : Exit Sub
@@ -529,11 +552,12 @@ Public Class FormKijunMenK
             End If
         End If
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub BtnDispS_Click(sender As Object, e As EventArgs) Handles BtnDispS.Click
         Dim Frm As New FormGraphKeyMizo
-        If Not analysis(0) Then Exit Sub
+        If Not analysisSafe(0) Then Exit Sub
         If Not System.IO.File.Exists(FilePath2) Then
             If English Then
                 MessageBox.Show("There is no Finish NC file.", "Confirmation") : Exit Sub
@@ -551,6 +575,7 @@ Public Class FormKijunMenK
             End If
         End If
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub btnDelXY_Click(sender As Object, e As EventArgs) Handles btnDelXY.Click
@@ -560,7 +585,11 @@ Public Class FormKijunMenK
     End Sub
 
     Private Sub btnList_Click(sender As Object, e As EventArgs) Handles btnList.Click
-        chkList()
+        Try
+            chkList()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Function chkList() As Boolean
@@ -581,10 +610,10 @@ Public Class FormKijunMenK
                 MsgBox("リスト：" & nodataln.ToString & " 行　  読み取り：" & ListNo.ToString & " 行" & vbCrLf & "切削高さリストに空白行があります。　最後の改行の場合は問題ありません。")
             End If
         End If
-        ' Heights must strictly descend, and from the second entry on negative values are
-        ' rejected. An empty or single-entry list passes this loop.
-        For i = 1 To ListNo - 1
-            If CutList(i) <= CutList(i + 1) Or CutList(i + 1) < 0 Then
+        ' Heights must strictly descend, and negative values are rejected. An empty list
+        ' passes this loop.
+        For i = 1 To ListNo
+            If (i < ListNo AndAlso CutList(i) <= CutList(i + 1)) Or CutList(i) < 0 Then
                 If English Then
                     MsgBox("Cutting Height List need to Decrese, and No same Line, no Minus value.")
                 Else
@@ -653,7 +682,7 @@ Public Class FormKijunMenK
 
     Private Sub BtnTimeA_Click(sender As Object, e As EventArgs) Handles BtnTimeA.Click
         Dim Frm As New FormNcTime
-        If Not analysis(0) Then Exit Sub
+        If Not analysisSafe(0) Then Exit Sub
         If Not System.IO.File.Exists(FilePath) Then
             If English Then
                 MessageBox.Show("There is no Roughing NC file.", "Confirmation") : Exit Sub
@@ -674,12 +703,13 @@ Public Class FormKijunMenK
         End If
         Frm.LblFile.Text = txtFileAra.Text
         Frm.ShowDialog()
+        Frm.Dispose()
 
     End Sub
 
     Private Sub BtnTimeS_Click(sender As Object, e As EventArgs) Handles BtnTimeS.Click
         Dim Frm As New FormNcTime
-        If Not analysis(0) Then Exit Sub
+        If Not analysisSafe(0) Then Exit Sub
         If Not System.IO.File.Exists(FilePath2) Then
             If English Then
                 MessageBox.Show("There is no Finish NC file.", "Confirmation") : Exit Sub
@@ -699,5 +729,6 @@ Public Class FormKijunMenK
         End If
         Frm.LblFile.Text = txtFileSiage.Text
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 End Class
