@@ -10,6 +10,7 @@ Partial Public Class FormKijunMenK2
     ''' rule. chk = 1 also runs the cutting height list check, which only code generation asks for.
     ''' </summary>
     Private Function analysis(ByVal chk As Integer) As Boolean
+        Try
         If txtZrapid.Text = "" Or _
             txtPich.Text = "" Or _
              txtMaxPich.Text = "" Or _
@@ -133,6 +134,10 @@ Partial Public Class FormKijunMenK2
         End If
         Imono = New Box(Xmin, Ymin, Xmax, Ymax)
         Return True
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return False
+        End Try
     End Function
     ''' <summary>
     ''' Writes three programs: a check program, a roughing program over the listed Z levels and a
@@ -145,6 +150,7 @@ Partial Public Class FormKijunMenK2
         Dim NowX As Double
         Dim NowY As Double
         Dim NowZ As Double
+        Dim OldCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Try
             If Not (analysis(1)) Then
                 Exit Sub
@@ -202,10 +208,19 @@ Partial Public Class FormKijunMenK2
                     Exit For
                 End If
             Next
+            If j = 0 Then
+                If English Then
+                    MsgBox("No Cutting Height is below the Cutting Volume.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("取り代より低い切削高さがありません。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                Exit Sub
+            End If
             ZUmin = j
             ZUmax = List
             ZInter = 1
             Label29.Text = Format(RH, "0.000")
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
             ' Builds a comment line that lists the Z levels to be cut, written into the check and
             ' roughing programs.
             Line = "("
@@ -428,6 +443,8 @@ Partial Public Class FormKijunMenK2
         Catch ex As Exception
             MsgBox(ex.Message)
             Exit Sub
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = OldCulture
         End Try
     End Sub
 
@@ -453,6 +470,18 @@ Partial Public Class FormKijunMenK2
     Private Sub FormSlide_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             Dim Line As String
+            ' The list is parsed again from the text box, stopping at the first blank line, so the
+            ' file stores what chkList would read. A non-numeric line throws and ends up in the
+            ' error message below.
+            ListNo = 0
+            MultiList = txtList.Lines
+            For Each Line In MultiList
+                If Trim(Line) = "" Then
+                    Exit For
+                End If
+                ListNo = ListNo + 1
+                CutList(ListNo) = CDbl(Trim(Line))
+            Next
             Dim Fout As New System.IO.StreamWriter(Curdr + "\KijunMenK2.ini")
             Dim i As Integer
             Fout.WriteLine(txtDia.Text)
@@ -478,18 +507,6 @@ Partial Public Class FormKijunMenK2
             Fout.WriteLine(txtFileSiage.Text)
             Fout.WriteLine(txtFileCheck.Text)
 
-            ' The list is parsed again from the text box, stopping at the first blank line, so the
-            ' file stores what chkList would read. A non-numeric line throws and ends up in the
-            ' error message below.
-            ListNo = 0
-            MultiList = txtList.Lines
-            For Each Line In MultiList
-                If Trim(Line) = "" Then
-                    Exit For
-                End If
-                ListNo = ListNo + 1
-                CutList(ListNo) = CDbl(Trim(Line))
-            Next
             Fout.WriteLine(ListNo)
             For i = 1 To ListNo
                 Line = CutList(i).ToString
@@ -514,7 +531,7 @@ Partial Public Class FormKijunMenK2
 
             If System.IO.File.Exists(Curdr + "\KijunMenK2.ini") Then
                 Dim Line As String
-                Dim Fin As New System.IO.StreamReader(Curdr + "\KijunMenK2.ini")
+                Using Fin As New System.IO.StreamReader(Curdr + "\KijunMenK2.ini")
                 Dim i As Integer
                 txtDia.Text = Fin.ReadLine
                 txtPich.Text = Fin.ReadLine
@@ -553,6 +570,7 @@ Partial Public Class FormKijunMenK2
                     End If
                 Next
                 Fin.Close()
+                End Using
             End If
             ' English labels are applied only after the settings file has been read. A read error
             ' exits before this point and the Japanese labels stay.
@@ -638,6 +656,7 @@ Partial Public Class FormKijunMenK2
             End If
         End If
         FG2.ShowDialog()
+        FG2.Dispose()
 
     End Sub
     Private Sub BtnDispA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispA.Click
@@ -664,6 +683,7 @@ Partial Public Class FormKijunMenK2
             End If
         End If
         FG2.ShowDialog()
+        FG2.Dispose()
 
     End Sub
     Private Sub BtnDispS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispS.Click
@@ -690,6 +710,7 @@ Partial Public Class FormKijunMenK2
             End If
         End If
         FG2.ShowDialog()
+        FG2.Dispose()
     End Sub
 
     Private Sub btnDelXY_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelXY.Click
@@ -703,7 +724,11 @@ Partial Public Class FormKijunMenK2
 
 
     Private Sub btnList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnList.Click
-        chkList()
+        Try
+            chkList()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
     ''' <summary>
     ''' Reads txtList into CutList starting at index 1 and stops at the first blank line. The
@@ -733,8 +758,8 @@ Partial Public Class FormKijunMenK2
             End If
         End If
         ' Equal neighbours fail as well as rising ones, so duplicate heights are rejected.
-        For i = 1 To ListNo - 1
-            If CutList(i) <= CutList(i + 1) Or CutList(i + 1) < 0.0# Then
+        For i = 1 To ListNo
+            If (i < ListNo AndAlso CutList(i) <= CutList(i + 1)) Or CutList(i) < 0.0# Then
                 If English Then
                     MsgBox("Cutting Height List need to Decrese, and No same Line, no Minus value.")
                 Else
@@ -827,6 +852,7 @@ Partial Public Class FormKijunMenK2
         End If
         FN.LblFile.Text = txtFileAra.Text
         FN.ShowDialog()
+        FN.Dispose()
     End Sub
 
     Private Sub BtnTimeS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeS.Click
@@ -855,5 +881,6 @@ Partial Public Class FormKijunMenK2
         End If
         FN.LblFile.Text = txtFileSiage.Text
         FN.ShowDialog()
+        FN.Dispose()
     End Sub
 End Class
