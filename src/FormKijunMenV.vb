@@ -12,6 +12,7 @@ Public Class FormKijunMenV
     ''' that fails.
     ''' </summary>
     Private Function analysis(ByVal chk As Integer) As Boolean
+        Try
 
         If txtZrapid.Text = "" Or txtPich.Text = "" Or txtMaxPich.Text = "" Or txtDia.Text = "" Or txtFeed.Text = "" Or _
             txtSpeed.Text = "" Or txtFeedS.Text = "" Or txtSpeedS.Text = "" Or txtXplus.Text = "" Or _
@@ -134,12 +135,17 @@ Public Class FormKijunMenV
             Return True
         End If
 
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return False
+        End Try
     End Function
 #End Region
 
 #Region "実行ボタン"
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click
-        ' Conversion errors from CDbl or CInt inside analysis, and file errors, land in the Catch
+        Dim OldCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
+        ' File errors land in the Catch
         ' and show only the exception text.
         Try
             If analysis(1) = False Then
@@ -191,17 +197,26 @@ Public Class FormKijunMenV
             Dim swn1, swn2 As System.IO.StreamWriter
             ' After chkList the list is strictly descending, so jStart is the first height below
             ' the stock allowance and every later entry is lower still. Heights at or above
-            ' Torisiro go into no file. If no entry qualifies, jStart stays 0 and the loops below
-            ' start at index 0.
+            ' Torisiro go into no file. If no entry qualifies, jStart stays 0 and no file is
+            ' written.
             For j = 1 To ListNo
                 If CutList(j) < Torisiro Then
                     jStart = j
                     Exit For
                 End If
             Next
+            If jStart = 0 Then
+                If English Then
+                    MsgBox("No Cutting Height is below the Cutting Volume.", , "Error!")
+                Else
+                    MsgBox("取り代より低い切削高さがありません。", , "エラー！")
+                End If
+                Exit Sub
+            End If
             ' Shows the pitch actually used, which may be wider than the entered one, or narrower
             ' after the extra pass.
             Label29.Text = Format(PichX, "0.000")
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
 
             ' This builds a comment line listing the heights used, for example "( Z3.0 Z1.5 Z0.5
             ' )".
@@ -383,6 +398,8 @@ Public Class FormKijunMenV
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = OldCulture
         End Try
     End Sub
 #End Region
@@ -405,9 +422,21 @@ Public Class FormKijunMenV
 #Region "終了時"
     Private Sub FormSlide_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Try
+            ' The list is re-read from the text box here, so ListNo and CutList change on closing
+            ' even without a run.
+            ListNo = 0
+            MultiList = txtList.Lines
+            For Each s As String In MultiList
+                If Trim(s) = "" Then
+                    Exit For
+                End If
+                ListNo += 1
+                CutList(ListNo) = CDbl(Trim(s))
+            Next
+
             ' The line order written here must match the order read in FormSlide_Load; adding a
             ' setting means changing both.
-            Dim stw As New System.IO.StreamWriter(Curdr & "\KijunMenV.ini")
+            Using stw As New System.IO.StreamWriter(Curdr & "\KijunMenV.ini")
             Dim i As Integer
             Dim str As String
             stw.WriteLine(txtDia.Text)
@@ -433,17 +462,6 @@ Public Class FormKijunMenV
             stw.WriteLine(txtFileAra.Text)
             stw.WriteLine(txtFileSiage.Text)
             stw.WriteLine(txtFileCheck.Text)
-            ' The list is re-read from the text box here, so ListNo and CutList change on closing
-            ' even without a run.
-            ListNo = 0
-            MultiList = txtList.Lines
-            For Each s As String In MultiList
-                If Trim(s) = "" Then
-                    Exit For
-                End If
-                ListNo += 1
-                CutList(ListNo) = CDbl(Trim(s))
-            Next
 
             ' The count goes before the heights so Load knows how many lines to read.
             stw.WriteLine(ListNo)
@@ -454,6 +472,7 @@ Public Class FormKijunMenV
             Next
 
             stw.Close()
+            End Using
         Catch ex As Exception
             If English Then
                 MsgBox(Curdr & "\KijunMenV.ini file is can't Write." & vbCrLf & ex.Message, , "Error!")
@@ -476,7 +495,7 @@ Public Class FormKijunMenV
                 Dim i As Integer
                 Dim str As String
 
-                Dim str1 As New System.IO.StreamReader(Curdr & "\KijunMenV.ini")
+                Using str1 As New System.IO.StreamReader(Curdr & "\KijunMenV.ini")
                 txtDia.Text = str1.ReadLine
                 txtPich.Text = str1.ReadLine
                 txtMaxPich.Text = str1.ReadLine
@@ -516,6 +535,7 @@ Public Class FormKijunMenV
                 Next
 
                 str1.Close()
+                End Using
 
             End If
             If English Then
@@ -598,6 +618,7 @@ Public Class FormKijunMenV
             Exit Sub
         End If
         frmGraph.ShowDialog()
+        frmGraph.Dispose()
     End Sub
 
 #End Region
@@ -625,6 +646,7 @@ Public Class FormKijunMenV
             Exit Sub
         End If
         frmGraph.ShowDialog()
+        frmGraph.Dispose()
     End Sub
 
 #End Region
@@ -652,6 +674,7 @@ Public Class FormKijunMenV
             Exit Sub
         End If
         frmGraph.ShowDialog()
+        frmGraph.Dispose()
     End Sub
 
 #End Region
@@ -670,14 +693,18 @@ Public Class FormKijunMenV
 
 #Region "リスト読み取りボタン"
     Private Sub btnList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnList.Click
-        chkList()
+        Try
+            chkList()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 #End Region
 
 #Region "リスト"
     ''' <summary>
     ''' Reads txtList into CutList from index 1, stopping at the first blank line, and sets ListNo.
-    ''' Returns False unless the heights strictly decrease and none after the first is negative. It
+    ''' Returns False unless the heights strictly decrease and none is negative. It
     ''' always shows the list it read, so btnExe shows it on every run. An empty list passes.
     ''' </summary>
     Private Function chkList() As Boolean
@@ -707,8 +734,8 @@ Public Class FormKijunMenV
             End If
         End If
 
-        For i = 1 To ListNo - 1
-            If CutList(i) <= CutList(i + 1) Or CutList(i + 1) < 0 Then
+        For i = 1 To ListNo
+            If (i < ListNo AndAlso CutList(i) <= CutList(i + 1)) Or CutList(i) < 0 Then
                 If English Then
                     MsgBox("Cutting Height List need to Decrese, and No same Line, no Minus value.")
                 Else
@@ -813,6 +840,7 @@ Public Class FormKijunMenV
         End If
         frmNcTime.LblFile.Text = txtFileAra.Text
         frmNcTime.ShowDialog()
+        frmNcTime.Dispose()
     End Sub
 #End Region
 
@@ -841,6 +869,7 @@ Public Class FormKijunMenV
         End If
         frmNcTime.LblFile.Text = txtFileSiage.Text
         frmNcTime.ShowDialog()
+        frmNcTime.Dispose()
     End Sub
 #End Region
 
