@@ -7,6 +7,7 @@ Public Class FormKijunMenV2
     Dim FilePath3 As String
 
     Private Function analysis(ByVal chk As Integer) As Boolean
+        Try
 
         If txtZrapid.Text = "" Or
             txtPich.Text = "" Or txtMaxPich.Text = "" Or txtDia.Text = "" Or
@@ -133,9 +134,14 @@ Public Class FormKijunMenV2
         Imono = New Box(Xmin, Ymin, Xmax, Ymax)
 
         Return True
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return False
+        End Try
     End Function
 
     Private Sub btnExe_Click(sender As System.Object, e As System.EventArgs) Handles btnExe.Click
+        Dim OldCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Try
 
             If analysis(1) = False Then Exit Sub
@@ -193,9 +199,18 @@ Public Class FormKijunMenV2
                     Exit For
                 End If
             Next
+            If IniP = 0 Then
+                If English Then
+                    MsgBox("No Cutting Height is below the Cutting Volume.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("取り代より低い切削高さがリストにありません。", , "エラー！")
+                End If
+                Exit Sub
+            End If
 
             ' Shows the actual pitch, which can differ from the entered one.
             Label29.Text = Format(l, "0.000")
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
 
             ' The header comment lists the heights from IniP down with one decimal, while the
             ' moves use three.
@@ -427,6 +442,8 @@ Public Class FormKijunMenV2
 
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = OldCulture
         End Try
     End Sub
 
@@ -449,6 +466,18 @@ Public Class FormKijunMenV2
             ' Curdr is Application.StartupPath, so the settings file sits in the executable's
             ' folder.
             iFile = Curdr & "\KijunMenV2.ini"               ''カレントフォルダーの設定ファイル
+
+            ' The list is parsed again from the text box as in chkList, stopping at the first
+            ' blank line, but without the order check.
+            ListNo = 0
+            MultiList = txtList.Lines
+            Dim line As String
+            For Each line In MultiList
+                If Trim(line) = "" Then Exit For
+                ListNo += 1
+                CutList(ListNo) = Trim(line)
+            Next
+
             sid = New StreamWriter(iFile)
 
             ' The write order here must match the read order in FormSlide_Load. The list count
@@ -479,17 +508,6 @@ Public Class FormKijunMenV2
             sid.WriteLine(txtFileSiage.Text)
             sid.WriteLine(txtFileCheck.Text)
 
-            ' The list is parsed again from the text box as in chkList, stopping at the first
-            ' blank line, but without the order check.
-            ListNo = 0
-            MultiList = txtList.Lines
-            Dim line As String
-            For Each line In MultiList
-                If Trim(line) = "" Then Exit For
-                ListNo += 1
-                CutList(ListNo) = Trim(line)
-            Next
-
             sid.WriteLine(ListNo)
 
             For i = 1 To ListNo
@@ -513,10 +531,9 @@ Public Class FormKijunMenV2
         Try
             ' Without the settings file the fields stay empty.
             If File.Exists(Curdr & "\KijunMenV2.ini") Then
-                Dim sid As StreamReader
                 Dim iFile As String
                 iFile = Curdr & "\KijunMenV2.ini"               ''カレントフォルダーの設定ファイル
-                sid = New StreamReader(iFile)
+                Using sid As New StreamReader(iFile)
 
                 txtDia.Text = sid.ReadLine
                 txtPich.Text = sid.ReadLine
@@ -559,6 +576,7 @@ Public Class FormKijunMenV2
                 Next
 
                 sid.Close()
+                End Using
             End If
 
             ' This relabelling sits inside the Try after the file read, so an exception while
@@ -646,6 +664,7 @@ Public Class FormKijunMenV2
         End If
 
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub BtnDispA_Click(sender As System.Object, e As System.EventArgs) Handles BtnDispA.Click
@@ -671,6 +690,7 @@ Public Class FormKijunMenV2
         End If
 
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
     Private Sub BtnDispS_Click(sender As System.Object, e As System.EventArgs) Handles BtnDispS.Click
         Dim frm As New FormGraphKijunMen
@@ -695,6 +715,7 @@ Public Class FormKijunMenV2
         End If
 
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
     Private Sub btnDelXY_Click(sender As System.Object, e As System.EventArgs) Handles btnDelXY.Click
         ' Only the area, height and allowance fields are cleared; tool settings, file names and
@@ -709,7 +730,11 @@ Public Class FormKijunMenV2
     End Sub
 
     Private Sub btnList_Click(sender As System.Object, e As System.EventArgs) Handles btnList.Click
-        chkList()
+        Try
+            chkList()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
 
     Private Function chkList() As Boolean
@@ -734,10 +759,10 @@ Public Class FormKijunMenV2
                 MsgBox("リスト：" + len.ToString + " 行　 " + " 読み取り：" + ListNo.ToString + " 行" + vbCrLf + "切削高さリストに空白行があります。　最後の改行の場合は問題ありません。")
             End If
         End If
-        ' Each height must be strictly greater than the next, and the next must not be negative.
-        ' An empty or one-line list passes.
-        For i = 1 To ListNo - 1
-            If CutList(i) <= CutList(i + 1) Or CutList(i + 1) < 0 Then
+        ' Each height must be strictly greater than the next, and none may be negative.
+        ' An empty list passes.
+        For i = 1 To ListNo
+            If (i < ListNo AndAlso CutList(i) <= CutList(i + 1)) Or CutList(i) < 0 Then
                 If English Then
                     MsgBox("Cutting Height List need to Decrese, and No same Line, no Minus value.")
                 Else
@@ -829,6 +854,7 @@ Public Class FormKijunMenV2
         frm.LblFile.Text = txtFileAra.Text
 
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub BtnTimeS_Click(sender As System.Object, e As System.EventArgs) Handles BtnTimeS.Click
@@ -858,6 +884,7 @@ Public Class FormKijunMenV2
         frm.LblFile.Text = txtFileSiage.Text
 
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 End Class
