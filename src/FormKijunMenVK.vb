@@ -4,6 +4,7 @@ Public Class FormKijunMenVK
     Dim FilePath3 As String
 
     Private Function analysis(ByVal chk As Integer) As Boolean
+        Try
         If txtZrapid.Text = "" Or _
         txtPich.Text = "" Or _
         txtMaxPich.Text = "" Or _
@@ -127,11 +128,16 @@ Public Class FormKijunMenVK
 
         Return True
 
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return False
+        End Try
     End Function
 
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click
 
 
+        Dim OldCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Try
             If analysis(1) = False Then Exit Sub
 
@@ -186,9 +192,18 @@ Public Class FormKijunMenVK
                     Exit For
                 End If
             Next
+            If No = 0 Then
+                If English Then
+                    MsgBox("There is no Cutting Height below the Cutting Volume.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("取り代より低い切削高さがありません。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                Exit Sub
+            End If
 
             'For 2WAY 
             Label29.Text = Format(X1, "0.000")
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
 
             Var3 = "("
             For i = No To ListNo
@@ -373,9 +388,11 @@ Public Class FormKijunMenVK
             End If
 
         Catch ex As Exception
-            ' Any error from parsing, list checking or writing ends up here, and its message is
+            ' Any error from writing ends up here, and its message is
             ' shown. Files written before the error are left as they are.
             MsgBox(ex.Message)
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = OldCulture
         End Try
 
     End Sub
@@ -396,6 +413,16 @@ Public Class FormKijunMenVK
             Dim i As Integer
             Dim buf As String
             Dim ts2 As System.IO.StreamWriter
+            ' The list is parsed again from the text box, and only the lines before the first
+            ' blank line are saved. A line that cannot be read as a number raises an error, which
+            ' is shown by the Catch below.
+            ListNo = 0
+            MultiList = txtList.Lines
+            For Each buf In MultiList
+                If Trim(buf) = "" Then Exit For
+                ListNo = ListNo + 1
+                CutList(ListNo) = CDbl(Trim(buf))
+            Next
             ' The line order here must match the read order in FormSlide_Load exactly, because the
             ' file has no keys.
             ts2 = New System.IO.StreamWriter(Curdr + "\KijunMenVK.ini")
@@ -424,16 +451,6 @@ Public Class FormKijunMenVK
             ts2.WriteLine(txtFileSiage.Text)
             ts2.WriteLine(txtFileCheck.Text)
 
-            ' The list is parsed again from the text box, and only the lines before the first
-            ' blank line are saved. A line that cannot be read as a number raises an error, which
-            ' is shown by the Catch below.
-            ListNo = 0
-            MultiList = txtList.Lines
-            For Each buf In MultiList
-                If Trim(buf) = "" Then Exit For
-                ListNo = ListNo + 1
-                CutList(ListNo) = CDbl(Trim(buf))
-            Next
             ts2.WriteLine(ListNo)
 
             For i = 1 To ListNo
@@ -459,8 +476,7 @@ Public Class FormKijunMenVK
         Curdr = System.Windows.Forms.Application.StartupPath
         Try
             If System.IO.File.Exists(Curdr & "\KijunMenVK.ini") Then
-                Dim ts As System.IO.StreamReader
-                ts = New System.IO.StreamReader(Curdr & "\KijunMenVK.ini")
+                Using ts As New System.IO.StreamReader(Curdr & "\KijunMenVK.ini")
                 txtDia.Text = ts.ReadLine
                 txtPich.Text = ts.ReadLine
                 txtMaxPich.Text = ts.ReadLine
@@ -500,6 +516,7 @@ Public Class FormKijunMenVK
                     End If
                 Next
                 ts.Close()
+                End Using
             End If
 
             If English Then  'Changed English
@@ -577,6 +594,7 @@ Public Class FormKijunMenVK
             Exit Sub
         End If
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
     '=== 荒取表示ボタン =================================
     Private Sub BtnDispA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispA.Click
@@ -599,6 +617,7 @@ Public Class FormKijunMenVK
             Exit Sub
         End If
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
     '=== 仕上表示ボタン ====================================
     Private Sub BtnDispS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispS.Click
@@ -621,6 +640,7 @@ Public Class FormKijunMenVK
             Exit Sub
         End If
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
     Private Sub btnDelXY_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelXY.Click
         txtZrapid.Text = ""
@@ -633,7 +653,11 @@ Public Class FormKijunMenVK
     End Sub
 
     Private Sub btnList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnList.Click
-        chkList()
+        Try
+            chkList()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
     Private Function chkList() As Boolean
         Dim chkLin As Integer
@@ -658,8 +682,8 @@ Public Class FormKijunMenVK
 
         ' Heights must strictly decrease and none may be negative. For example, 5, 3, 1 passes,
         ' but 5, 5 or 3, 5 fails.
-        For i = 1 To ListNo - 1
-            If CutList(i) <= CutList(i + 1) Or CutList(i + 1) < 0 Then
+        For i = 1 To ListNo
+            If (i < ListNo AndAlso CutList(i) <= CutList(i + 1)) Or CutList(i) < 0 Then
                 If English Then
                     MsgBox("Cutting Height List need to Decrese, and No same Line, no Minus value.")
                 Else
@@ -751,6 +775,7 @@ Public Class FormKijunMenVK
         End If
         frm.LblFile.Text = txtFileAra.Text
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -776,5 +801,6 @@ Public Class FormKijunMenVK
         End If
         frm.LblFile.Text = txtFileSiage.Text
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 End Class
