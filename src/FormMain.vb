@@ -4,6 +4,7 @@ Imports System.Windows.Forms
 
 Public Class FormMain
     Dim objMutex As Mutex
+    Dim blnStarted As Boolean = False
 
     Private Sub btnEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnd.Click
         Me.Close()
@@ -14,14 +15,16 @@ Public Class FormMain
     Private Sub FormMain_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' The six values are written in the same order that Load reads them back, so any change
         ' here must be matched there.
-        Dim SW As New StreamWriter(Curdr & "\Parameter.ini")
-        SW.WriteLine(UseEditor)
-        SW.WriteLine(FastX)
-        SW.WriteLine(FastY)
-        SW.WriteLine(FastZ)
-        SW.WriteLine(G00Hosei)
-        SW.WriteLine(G01Hosei)
-        SW.Close()
+        If blnStarted Then
+            Dim SW As New StreamWriter(Curdr & "\Parameter.ini")
+            SW.WriteLine(UseEditor)
+            SW.WriteLine(FastX)
+            SW.WriteLine(FastY)
+            SW.WriteLine(FastZ)
+            SW.WriteLine(G00Hosei)
+            SW.WriteLine(G01Hosei)
+            SW.Close()
+        End If
         objMutex.Close()
     End Sub
 
@@ -39,7 +42,9 @@ Public Class FormMain
                 MessageBox.Show("すでにアプリケーションが起動しています。")
             End If
             Me.Close()
+            Exit Sub
         End If
+        blnStarted = True
 
         Try
             Curdr = Application.StartupPath()
@@ -95,6 +100,7 @@ Public Class FormMain
         'メンテナンスメニュー
         Dim f As New UserFormMente
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub btnEnglish_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnglish.Click
@@ -148,6 +154,7 @@ Public Class FormMain
     Private Sub btnSet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSet.Click
         Dim f As New FormSet
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub btnTeimen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTeimen.Click
@@ -156,6 +163,7 @@ Public Class FormMain
         If UserCheckRight() = True Then
             f.ShowDialog()
         End If
+        f.Dispose()
     End Sub
 
     Private Sub btnKey_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKey.Click
@@ -163,5 +171,6 @@ Public Class FormMain
         If UserCheckRight() = True Then
             f.ShowDialog()
         End If
+        f.Dispose()
     End Sub
 End Class
