@@ -25,6 +25,7 @@ Public Class FormMenu1
         If UserRightCheck.UserCheckRight() = True Then
             frmMenu4.ShowDialog()
         End If
+        frmMenu4.Dispose()
     End Sub
 
     Private Sub btnExe2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe2.Click
@@ -32,6 +33,7 @@ Public Class FormMenu1
         If UserRightCheck.UserCheckRight() = True Then
             frmMenu5.ShowDialog()
         End If
+        frmMenu5.Dispose()
     End Sub
 
     Private Sub btnExeV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExeV.Click
@@ -39,6 +41,7 @@ Public Class FormMenu1
         If UserRightCheck.UserCheckRight() = True Then
             frmMenu6.ShowDialog()
         End If
+        frmMenu6.Dispose()
     End Sub
 
     Private Sub btnExeV2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExeV2.Click
@@ -46,6 +49,7 @@ Public Class FormMenu1
         If UserRightCheck.UserCheckRight() = True Then
             frmMenu7.ShowDialog()
         End If
+        frmMenu7.Dispose()
     End Sub
 
     Private Sub btnExeK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExeK.Click
@@ -53,6 +57,7 @@ Public Class FormMenu1
         If UserRightCheck.UserCheckRight() = True Then
             frmMenu6.ShowDialog()
         End If
+        frmMenu6.Dispose()
     End Sub
 
     Private Sub btnExeK2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExeK2.Click
@@ -60,6 +65,7 @@ Public Class FormMenu1
         If UserRightCheck.UserCheckRight() = True Then
             frmMenu7.ShowDialog()
         End If
+        frmMenu7.Dispose()
     End Sub
 
     Private Sub btnExeKV_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExeKV.Click
@@ -67,6 +73,7 @@ Public Class FormMenu1
         If UserRightCheck.UserCheckRight() = True Then
             frmMenu6.ShowDialog()
         End If
+        frmMenu6.Dispose()
     End Sub
 
     Private Sub btnExeKV2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExeKV2.Click
@@ -74,6 +81,7 @@ Public Class FormMenu1
         If UserRightCheck.UserCheckRight() = True Then
             frmMenu7.ShowDialog()
         End If
+        frmMenu7.Dispose()
     End Sub
 
     Private Sub btnExe5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe5.Click
@@ -81,6 +89,7 @@ Public Class FormMenu1
         If UserRightCheck.UserCheckRight() = True Then
             frmMenu5.ShowDialog()
         End If
+        frmMenu5.Dispose()
     End Sub
 
     ''' <summary>
