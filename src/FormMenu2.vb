@@ -41,6 +41,7 @@ Public Class FormMenu2
             Form3.ShowDialog()
         End If
 
+        Form3.Dispose()
         Form3 = Nothing
     End Sub
 
@@ -57,6 +58,7 @@ Public Class FormMenu2
             Form4.ShowDialog()
         End If
 
+        Form4.Dispose()
         Form4 = Nothing
     End Sub
     ''' <summary>
@@ -70,6 +72,7 @@ Public Class FormMenu2
             Form4.ShowDialog()
         End If
 
+        Form4.Dispose()
         Form4 = Nothing
     End Sub
 
@@ -86,6 +89,7 @@ Public Class FormMenu2
             Form6.ShowDialog()
         End If
 
+        Form6.Dispose()
         Form6 = Nothing
     End Sub
 
@@ -97,6 +101,7 @@ Public Class FormMenu2
             Form6.ShowDialog()
         End If
 
+        Form6.Dispose()
         Form6 = Nothing
     End Sub
 
@@ -113,6 +118,7 @@ Public Class FormMenu2
             Form3.ShowDialog()
         End If
 
+        Form3.Dispose()
         Form3 = Nothing
     End Sub
 
@@ -129,6 +135,7 @@ Public Class FormMenu2
             Form4.ShowDialog()
         End If
 
+        Form4.Dispose()
         Form4 = Nothing
     End Sub
 
@@ -143,6 +150,7 @@ Public Class FormMenu2
             Form4.ShowDialog()
         End If
 
+        Form4.Dispose()
         Form4 = Nothing
     End Sub
 
@@ -159,6 +167,7 @@ Public Class FormMenu2
             Form6.ShowDialog()
         End If
 
+        Form6.Dispose()
         Form6 = Nothing
     End Sub
 
@@ -170,6 +179,7 @@ Public Class FormMenu2
             Form6.ShowDialog()
         End If
 
+        Form6.Dispose()
         Form6 = Nothing
     End Sub
 
