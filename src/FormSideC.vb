@@ -17,6 +17,7 @@ Public Class FormSideC
     ''' returns False. Values checked before the failure are already stored.
     ''' </summary>
     Private Function analysis() As Boolean
+        Try
         ' Only these eight settings are required. Coordinate and range fields may be blank, and a
         ' blank one just switches its side off.
         If txtZrapid.Text = "" Or txtFukasa.Text = "" Or txtTorisiro.Text = "" Or txtSessaku.Text = "" Or txtDia.Text = "" Or txtFeed.Text = "" Or txtSpeed.Text = "" Or txtZKirikomi.Text = "" Then
@@ -266,6 +267,10 @@ Public Class FormSideC
         FilePath = txtDir.Text + "\" + txtFile.Text
         FilePath2 = txtDir.Text + "\" + txtFile2.Text
         analysis = True
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            analysis = False
+        End Try
 
     End Function
 
@@ -276,6 +281,7 @@ Public Class FormSideC
     ''' </summary>
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click
 
+        Dim OldCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Try
             If analysis() = False Then
                 Exit Sub
@@ -302,6 +308,7 @@ Public Class FormSideC
             InputFeed = Feed * 2
 
             Dim SW As StreamWriter
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
             SW = New StreamWriter(FilePath)
             SW.WriteLine("%")
             SW.WriteLine("(SIDE CUTTER)")
@@ -468,6 +475,8 @@ Public Class FormSideC
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = OldCulture
         End Try
 
     End Sub
@@ -554,7 +563,7 @@ Public Class FormSideC
             ' With no SideC.ini, no radio button is checked, and analysis then takes G92 as 0 and
             ' M03 as 0. The programs then start with G90G00 and use M04.
             If System.IO.File.Exists(Curdr & "\SideC.ini") Then
-                Dim SR As StreamReader = New StreamReader(Curdr & "\SideC.ini")
+                Using SR As StreamReader = New StreamReader(Curdr & "\SideC.ini")
                 txtZKirikomi.Text = SR.ReadLine
                 txtDia.Text = SR.ReadLine
                 txtFeed.Text = SR.ReadLine
@@ -596,6 +605,7 @@ Public Class FormSideC
                 txtFile.Text = SR.ReadLine
                 txtFile2.Text = SR.ReadLine
                 SR.Close()
+                End Using
             End If
             ' The English relabelling sits in the same Try as the read, so a read error leaves the
             ' Designer's Japanese captions.
@@ -674,6 +684,7 @@ Public Class FormSideC
         End If
 
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub BtnDisp2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDisp2.Click
@@ -703,6 +714,7 @@ Public Class FormSideC
         End If
 
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 
@@ -791,6 +803,7 @@ Public Class FormSideC
         End If
         frm.LblFile.Text = txtFile.Text
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub BtnTimeS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeS.Click
@@ -819,6 +832,7 @@ Public Class FormSideC
         End If
         frm.LblFile.Text = txtFile2.Text
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 
