@@ -29,6 +29,7 @@ Public Class FormUMizo
             Return False
         End If
 
+        Try
         ' Radii are derived only after both diameters pass the > 0 check.
         CutAD = txtADia.Text : CutSD = txtSDia.Text
         If CutAD <= 0 Or CutSD <= 0 Then
@@ -202,6 +203,14 @@ Public Class FormUMizo
         Else
             YValue(4) = txtY4.Text
         End If
+        Catch ex As InvalidCastException
+            If English Then
+                MsgBox("Input a Numeric Value.", , "Error!")
+            Else
+                MsgBox("数値を入力してください。", , "エラー！")
+            End If
+            Return False
+        End Try
 
         'G92の有無
         If RdoBtnYes.Checked = True Then
@@ -229,6 +238,7 @@ Public Class FormUMizo
     End Function
 
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click
+        Dim OldCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Try
             If analysis() = False Then Exit Sub
 
@@ -254,6 +264,7 @@ Public Class FormUMizo
             ' The files are written in a fixed order: check (FilePath3), roughing (FilePath),
             ' finish (FilePath2). Each opens with "%" and a comment header, and ends X0Y0, M05,
             ' M02, "%".
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
             Dim sw As StreamWriter = New StreamWriter(FilePath3)
             sw.WriteLine("%")
             sw.WriteLine("(U SLOT ROUGHING CHECK -OFFSET G41)")
@@ -500,6 +511,8 @@ Public Class FormUMizo
 
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = OldCulture
         End Try
     End Sub
 
@@ -573,7 +586,7 @@ Public Class FormUMizo
             ' With no ini file, the fields stay empty and analysis reports blanks until they are
             ' filled.
             If System.IO.File.Exists(Curdr & "\UMizo.ini") = True Then
-                Dim sr As StreamReader = New StreamReader(Curdr & "\UMizo.ini")
+                Using sr As StreamReader = New StreamReader(Curdr & "\UMizo.ini")
                 txtADia.Text = sr.ReadLine()
                 txtAD.Text = sr.ReadLine()
                 txtZKirikomi.Text = sr.ReadLine()
@@ -608,6 +621,7 @@ Public Class FormUMizo
                 txtFileSiage.Text = sr.ReadLine()
                 txtFileCheck.Text = sr.ReadLine()
                 sr.Close()
+                End Using
             End If
 
             ' This relabelling is inside the same Try as the ini read. A read failure jumps to
@@ -697,6 +711,7 @@ Public Class FormUMizo
 
             '作図をして、図を描く
             ObjForm.ShowDialog()
+            ObjForm.Dispose()
         End If
     End Sub
 
@@ -724,6 +739,7 @@ Public Class FormUMizo
 
             '作図をして、図を描く
             ObjForm.ShowDialog()
+            ObjForm.Dispose()
         End If
     End Sub
 
@@ -751,6 +767,7 @@ Public Class FormUMizo
 
             '作図をして、図を描く
             ObjForm.ShowDialog()
+            ObjForm.Dispose()
         End If
     End Sub
 
@@ -918,6 +935,7 @@ Public Class FormUMizo
 
             objNcTime.LblFile.Text = txtFileAra.Text
             objNcTime.ShowDialog()
+            objNcTime.Dispose()
 
         End If
     End Sub
@@ -947,6 +965,7 @@ Public Class FormUMizo
 
             objNcTime.LblFile.Text = txtFileSiage.Text
             objNcTime.ShowDialog()
+            objNcTime.Dispose()
         End If
     End Sub
 
