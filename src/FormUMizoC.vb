@@ -23,6 +23,7 @@ Public Class FormUMizoC
             analysis = False : Exit Function
         End If
 
+        Try
         ' Text is converted to numbers implicitly when assigned.
         CutAD = txtADia.Text
         CutSD = txtSDia.Text
@@ -230,9 +231,14 @@ Public Class FormUMizoC
         FilePath3 = txtDir.Text & "\" & txtFileCheck.Text
 
         analysis = True
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            analysis = False
+        End Try
     End Function
 
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click
+        Dim OldCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Try
             If analysis() = False Then Exit Sub
 
@@ -259,6 +265,7 @@ Public Class FormUMizoC
 
             ' The three files are written in this order: check, roughing, finishing. If an error
             ' occurs partway, the files already written stay in place.
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
             Dim fs3 As New System.IO.StreamWriter(FilePath3)
             fs3.WriteLine("%")
             fs3.WriteLine("(U SLOT -HORIZONTAL ROUGHING CHECK -TOOL CENTER)")
@@ -490,6 +497,8 @@ Public Class FormUMizoC
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = OldCulture
         End Try
 
     End Sub
@@ -568,7 +577,7 @@ Public Class FormUMizoC
         Curdr = Application.StartupPath
         Try
             If System.IO.File.Exists(Curdr & "\UMizoC.ini") Then
-                Dim fs As New System.IO.StreamReader(Curdr & "\UMizoC.ini")
+                Using fs As New System.IO.StreamReader(Curdr & "\UMizoC.ini")
                 txtADia.Text = fs.ReadLine()
                 txtAD.Text = fs.ReadLine()
                 txtZKirikomi.Text = fs.ReadLine()
@@ -608,6 +617,7 @@ Public Class FormUMizoC
                 txtFileCheck.Text = fs.ReadLine()
 
                 fs.Close()
+                End Using
             End If
 
             If English = True Then
@@ -701,6 +711,7 @@ Public Class FormUMizoC
             Exit Sub
         End If
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -728,6 +739,7 @@ Public Class FormUMizoC
             Exit Sub
         End If
         frm.ShowDialog()
+        frm.Dispose()
 
 
     End Sub
@@ -756,6 +768,7 @@ Public Class FormUMizoC
             Exit Sub
         End If
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -903,6 +916,7 @@ Public Class FormUMizoC
         End If
         frm.LblFile.Text = txtFileAra.Text
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub BtnTimeS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeS.Click
@@ -930,6 +944,7 @@ Public Class FormUMizoC
         End If
         frm.LblFile.Text = txtFileSiage.Text
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 End Class
