@@ -10,6 +10,7 @@ Public Class FormUMizoCV
 
    
     Private Function analysis() As Boolean
+        Try
         ' Every field listed here is required. The light-blue X/Y fields may be blank; that only
         ' skips slots. CDbl and CInt below throw on non-numeric text.
         If txtZrapid.Text = "" Or txtHaba.Text = "" Or txtFukasaA.Text = "" Or txtFukasaS.Text = "" Or _
@@ -175,10 +176,15 @@ Public Class FormUMizoCV
         FilePath3 = txtDir.Text & "\" & txtFileCheck.Text
 
         Return(True)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return(False)
+        End Try
     End Function
 
 
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click
+        Dim OldCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Try
             If Not analysis() Then Exit Sub
 
@@ -198,6 +204,7 @@ Public Class FormUMizoCV
             '  Check File
             '
             '************************************************
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
             Dim Sw As New StreamWriter(FilePath3)
             ' Files are written in the order check, rough, finish. An exception stops at that
             ' point, and files already written stay as they are.
@@ -448,6 +455,8 @@ Public Class FormUMizoCV
 
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = OldCulture
         End Try
     End Sub
 
@@ -513,7 +522,7 @@ Public Class FormUMizoCV
         Curdr = Application.StartupPath
         Try
             If File.Exists(Curdr & "\UMizoCV.ini") Then
-                Dim Sr As StreamReader = New StreamReader(Curdr & "\UMizoCV.ini")
+                Using Sr As StreamReader = New StreamReader(Curdr & "\UMizoCV.ini")
                 txtADia.Text = Sr.ReadLine
                 txtAD.Text = Sr.ReadLine
                 txtZKirikomi.Text = Sr.ReadLine
@@ -545,6 +554,7 @@ Public Class FormUMizoCV
                 txtFileSiage.Text = Sr.ReadLine
                 txtFileCheck.Text = Sr.ReadLine
                 Sr.Close()
+                End Using
             End If
             If English Then
                 Me.Text = "U SLOT VERTICAL (TOOL CENTER)"
@@ -618,6 +628,7 @@ Public Class FormUMizoCV
             End If
 
             frmCircle.ShowDialog()
+            frmCircle.Dispose()
         End If
 
     End Sub
@@ -639,6 +650,7 @@ Public Class FormUMizoCV
             End If
 
             frmCircle.ShowDialog()
+            frmCircle.Dispose()
         End If
 
     End Sub
@@ -660,6 +672,7 @@ Public Class FormUMizoCV
             End If
 
             frmCircle.ShowDialog()
+            frmCircle.Dispose()
         End If
 
     End Sub
@@ -795,6 +808,7 @@ Public Class FormUMizoCV
             FrmUtime.LblFile.Text = txtFileAra.Text
 
             FrmUtime.ShowDialog()
+            FrmUtime.Dispose()
         End If
     End Sub
 
@@ -818,6 +832,7 @@ Public Class FormUMizoCV
             FrmUtime.LblFile.Text = txtFileSiage.Text
 
             FrmUtime.ShowDialog()
+            FrmUtime.Dispose()
         End If
 
     End Sub
