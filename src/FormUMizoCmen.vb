@@ -24,8 +24,9 @@ Public Class FormUMizoCmen
             Return False
         End If
 
-        ' CDbl rejects non-numeric text by throwing, not by returning False. Of the callers, only
-        ' btnExe_Click wraps analysis in a Try.
+        ' CDbl rejects non-numeric text by throwing, not by returning False. The Try below shows
+        ' that as a message and returns False.
+        Try
         CutAD = CDbl(txtADia.Text)
         CutSD = CDbl(txtSDia.Text)
         If CutAD <= 0 Or CutSD <= 0 Then ' ゼロ以下ならエラー
@@ -245,14 +246,19 @@ Public Class FormUMizoCmen
         End If
 
         Return True
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return False
+        End Try
     End Function
 
     '///////////////////////////////////////////////////////////
     'ＮＣデータ作成実行処理
     '///////////////////////////////////////////////////////////
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click
-        ' Non-numeric entries make CDbl or CInt throw inside analysis. Here that lands in the
-        ' Catch and is shown as a message.
+        ' Non-numeric entries are reported by analysis itself. Other errors here land in the
+        ' Catch and are shown as a message.
+        Dim OldCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Try
             If analysis() = False Then Exit Sub
             ' One prompt covers all three files. On OK all three are rewritten, because a
@@ -285,6 +291,7 @@ Public Class FormUMizoCmen
             Dim SCorner12X As Double
 
             'チェックファイル名 FILEPATH3
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
             Dim Ssw3 As New StreamWriter(FilePath3)
             Ssw3.WriteLine("%")
             Ssw3.WriteLine("(U SLOT CHAMFER - HORIZONTAL ROUGHING CHECK -OFFSET G41)")
@@ -554,6 +561,8 @@ Public Class FormUMizoCmen
 
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = OldCulture
         End Try
     End Sub
     'パス入力確認ボタンの処理
@@ -623,7 +632,7 @@ Public Class FormUMizoCmen
             If System.IO.File.Exists(Curdr & "\UMizoCmen.ini") Then
                 ' Reads the lines in the order FormSlide_FormClosing writes them. A short file
                 ' yields Nothing for the missing lines, which leaves those boxes empty.
-                Dim sSs As New StreamReader(Curdr & "\UMizoCmen.ini")
+                Using sSs As New StreamReader(Curdr & "\UMizoCmen.ini")
                 txtADia.Text = sSs.ReadLine
                 txtAD.Text = sSs.ReadLine
                 txtZKirikomi.Text = sSs.ReadLine
@@ -660,6 +669,7 @@ Public Class FormUMizoCmen
                 txtFileSiage.Text = sSs.ReadLine
                 txtFileCheck.Text = sSs.ReadLine
                 sSs.Close()
+                End Using
             End If
             ' The English relabeling sits inside the same Try, so a read error in the ini file
             ' also skips it.
@@ -743,6 +753,7 @@ Public Class FormUMizoCmen
             Exit Sub
         End If
         frmGraphCircle1.ShowDialog()
+        frmGraphCircle1.Dispose()
     End Sub
     Private Sub BtnDispA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispA.Click
         Dim frmGraphCircle1 As New FormGraphKeyMizo '処理用ウィンドウのインスタンス
@@ -765,6 +776,7 @@ Public Class FormUMizoCmen
             Exit Sub
         End If
         frmGraphCircle1.ShowDialog()
+        frmGraphCircle1.Dispose()
     End Sub
     Private Sub BtnDispS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispS.Click
         Dim frmGraphCircle1 As New FormGraphKeyMizo '処理用ウィンドウのインスタンス
@@ -788,6 +800,7 @@ Public Class FormUMizoCmen
             Exit Sub
         End If
         frmGraphCircle1.ShowDialog()
+        frmGraphCircle1.Dispose()
     End Sub
     ''' <summary>
     ''' Writes the slot outline, not the tool path, to File9. For each enabled slot it writes the
@@ -967,6 +980,7 @@ Public Class FormUMizoCmen
         End If
         frmNcTime1.LblFile.Text = txtFileAra.Text
         frmNcTime1.ShowDialog()
+        frmNcTime1.Dispose()
     End Sub
     Private Sub BtnTimeS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeS.Click
         Dim frmNcTime1 As New FormNcTime '処理用ウィンドウのインスタンス
@@ -991,6 +1005,7 @@ Public Class FormUMizoCmen
         End If
         frmNcTime1.LblFile.Text = txtFileSiage.Text
         frmNcTime1.ShowDialog()
+        frmNcTime1.Dispose()
     End Sub
 
 End Class
