@@ -11,6 +11,7 @@ Public Class FormUMizoCmenC
     ''' assigned before that point keep their new values.
     ''' </summary>
     Private Function analysis() As Boolean
+        Try
 
         If txtZrapid.Text = "" Or txtHaba.Text = "" Or txtFukasaA.Text = "" _
          Or txtFukasaS.Text = "" Or txtCmen.Text = "" _
@@ -261,10 +262,20 @@ Public Class FormUMizoCmenC
             Return True
         End If
 
+        Catch ex As Exception
+            If English = True Then
+                MsgBox(ex.Message, , "Error!")
+            Else
+                MsgBox(ex.Message, , "エラー！")
+            End If
+            Return False
+        End Try
+
     End Function
 
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click
 
+        Dim OldCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Try
 
             If analysis() = False Then Exit Sub
@@ -299,6 +310,7 @@ Public Class FormUMizoCmenC
 
             ' Files are written in the order check, roughing, finish. An exception stops at the
             ' file being written, and the files before it stay on disk.
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
             Fs = New System.IO.StreamWriter(FilePath3)
 
             Fs.WriteLine("%")
@@ -640,6 +652,8 @@ Public Class FormUMizoCmenC
 
             MsgBox(ex.Message)
 
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = OldCulture
         End Try
 
     End Sub
@@ -732,8 +746,7 @@ Public Class FormUMizoCmenC
             ' off.
             If File.Exists(Curdr & "\UMizoCmenC.ini") = True Then
 
-                Dim R As StreamReader
-                R = New StreamReader(Curdr & "\UMizoCmenC.ini")
+                Using R As New StreamReader(Curdr & "\UMizoCmenC.ini")
 
                 txtADia.Text = R.ReadLine()
                 txtAD.Text = R.ReadLine()
@@ -775,6 +788,7 @@ Public Class FormUMizoCmenC
                 txtFileCheck.Text = R.ReadLine()
 
                 R.Close()
+                End Using
 
             End If
 
@@ -878,6 +892,7 @@ Public Class FormUMizoCmenC
         End If
 
         FCircle.ShowDialog()
+        FCircle.Dispose()
 
     End Sub
 
@@ -914,6 +929,7 @@ Public Class FormUMizoCmenC
         End If
 
         FCircle.ShowDialog()
+        FCircle.Dispose()
 
     End Sub
 
@@ -950,6 +966,7 @@ Public Class FormUMizoCmenC
         End If
 
         FCircle.ShowDialog()
+        FCircle.Dispose()
 
     End Sub
 
@@ -1164,6 +1181,7 @@ Public Class FormUMizoCmenC
         F.LblFile.Text = txtFileAra.Text
 
         F.ShowDialog()
+        F.Dispose()
 
     End Sub
 
@@ -1201,6 +1219,7 @@ Public Class FormUMizoCmenC
         F.LblFile.Text = txtFileSiage.Text
 
         F.ShowDialog()
+        F.Dispose()
 
     End Sub
 
