@@ -29,6 +29,7 @@ Public Class FormUMizoCmenCV
     ''' current boxes.
     ''' </summary>
     Private Function analysis() As Boolean
+        Try
         ' The coordinate boxes are not required here, because a blank one means that slot is
         ' skipped.
         If txtZrapid.Text = "" Or txtHaba.Text = "" Or txtFukasaA.Text = "" Or txtFukasaS.Text = "" Or txtCmen.Text = "" Or txtADia.Text = "" Or txtAD.Text = "" Or txtAFeed.Text = "" Or txtASpeed.Text = "" Or txtZKirikomi.Text = "" Or txtSDia.Text = "" Or txtSD.Text = "" Or txtSFeed.Text = "" Or txtSSpeed.Text = "" Or txtSKaisu.Text = "" Or txtG01Mode.Text = "" Then
@@ -252,6 +253,14 @@ Public Class FormUMizoCmenCV
         FilePath2 = txtDir.Text & "\" & txtFileSiage.Text           '仕上げファイル名の設定
         FilePath3 = txtDir.Text & "\" & txtFileCheck.Text           '荒取りチェックファイルの設定
         Return True
+        Catch ex As Exception
+            If English = True Then
+                MsgBox("Input a Numeric Value." & Chr(13) & Chr(10) & ex.Message, , "Error!")
+            Else
+                MsgBox("数値を入力してください。" & Chr(13) & Chr(10) & ex.Message, , "エラー！")
+            End If
+            Return False
+        End Try
     End Function
 #End Region
 #Region "実行ボタンの処理"
@@ -268,6 +277,7 @@ Public Class FormUMizoCmenCV
         Dim Yk As Double
         Dim CW0 As Double
 
+        Dim OldCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Try
             If analysis() = False Then Exit Sub
 
@@ -289,6 +299,7 @@ Public Class FormUMizoCmenCV
             Pai45 = 1 / Math.Sqrt(2)
 
             '荒取りチェック
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
             Wsw = New StreamWriter(FilePath3)
             ' StreamWriter truncates an existing file. The three files are written in turn (check,
             ' roughing, finish), so an exception partway leaves the earlier ones already
@@ -583,6 +594,8 @@ Public Class FormUMizoCmenCV
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = OldCulture
         End Try
     End Sub
 #End Region
@@ -660,7 +673,6 @@ Public Class FormUMizoCmenCV
 #Region "立ち上がり処理"
 
     Private Sub FormSlide_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim Rsw As System.IO.StreamReader
 
         ' Curdr is set before the Try so that FormClosing has a folder even when loading fails.
         Curdr = Application.StartupPath                             ' iniファイルの場所格納
@@ -668,7 +680,7 @@ Public Class FormUMizoCmenCV
             ' Without an ini file the boxes stay empty and neither radio button is checked.
             ' analysis then treats G92 as off.
             If File.Exists(Curdr & "\UMizoCmenCV.ini") = True Then
-                Rsw = New StreamReader(Curdr & "\UMizoCmenCV.ini")
+                Using Rsw As New StreamReader(Curdr & "\UMizoCmenCV.ini")
                 txtADia.Text = Rsw.ReadLine
                 txtAD.Text = Rsw.ReadLine
                 txtZKirikomi.Text = Rsw.ReadLine
@@ -705,6 +717,7 @@ Public Class FormUMizoCmenCV
                 txtFileSiage.Text = Rsw.ReadLine
                 txtFileCheck.Text = Rsw.ReadLine
                 Rsw.Close()
+                End Using
             End If
             ' The English labels sit inside the same Try, so a read error also leaves the Japanese
             ' labels in place.
@@ -796,6 +809,7 @@ Public Class FormUMizoCmenCV
             Exit Sub
         End If
         FormG.ShowDialog()
+        FormG.Dispose()
     End Sub
 #End Region
 #Region "荒取りの描画"
@@ -824,6 +838,7 @@ Public Class FormUMizoCmenCV
             Exit Sub
         End If
         FormG.ShowDialog()
+        FormG.Dispose()
     End Sub
 #End Region
 #Region "仕上げの描画"
@@ -852,6 +867,7 @@ Public Class FormUMizoCmenCV
             Exit Sub
         End If
         FormG.ShowDialog()
+        FormG.Dispose()
     End Sub
 #End Region
 #Region "描画処理"
@@ -1033,6 +1049,7 @@ Public Class FormUMizoCmenCV
         End If
         FormT.LblFile.Text = txtFileAra.Text
         FormT.ShowDialog()
+        FormT.Dispose()
     End Sub
 
     Private Sub BtnTimeS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeS.Click
@@ -1061,5 +1078,6 @@ Public Class FormUMizoCmenCV
         End If
         FormT.LblFile.Text = txtFileSiage.Text
         FormT.ShowDialog()
+        FormT.Dispose()
     End Sub
 End Class
