@@ -18,6 +18,7 @@ Public Class FormUMizoV
     ''' preview and time buttons. Shows one message for the first problem found and returns False.
     ''' </summary>
     Private Function analysis() As Boolean
+        Try
         ' Every field except the light-blue coordinate group is required. Blank coordinate fields
         ' only disable slots.
         If txtZrapid.Text = "" Or txtHaba.Text = "" _
@@ -238,6 +239,14 @@ Public Class FormUMizoV
             End If
             Return True
         End If
+        Catch ex As System.Exception
+            If English Then
+                MsgBox("Input a Numeric Value." & vbCrLf & ex.Message, , "Error!")
+            Else
+                MsgBox("数値を入力してください。" & vbCrLf & ex.Message, , "エラー！")
+            End If
+            Return False
+        End Try
     End Function
 
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click
@@ -253,6 +262,7 @@ Public Class FormUMizoV
         Dim Kaisu As Integer
 
 
+        Dim OldCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Try
             'データの入力チェック 
             If analysis() = 0 Then
@@ -281,6 +291,7 @@ Public Class FormUMizoV
             End If
             ' Files are written in the order check, roughing, finishing. An exception stops the
             ' rest, and files already written stay on disk.
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
             Dim ss As New System.IO.StreamWriter(FilePath3)
             ss.WriteLine("%")
             ss.WriteLine("(U SLOT -VERTICAL ROUGHING CHECK -OFFSET G41)")
@@ -540,6 +551,8 @@ Public Class FormUMizoV
             End If
         Catch ex As System.Exception
             MsgBox(ex.Message)
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = OldCulture
         End Try
     End Sub
 
@@ -612,7 +625,7 @@ Public Class FormUMizoV
         Try
             If System.IO.File.Exists(Curdr & "\UMizoV.ini") = True Then
                 ' Fields are read by position, in the order FormClosing writes them.
-                Dim sr As New System.IO.StreamReader(Curdr & "\UMizoV.ini")
+                Using sr As New System.IO.StreamReader(Curdr & "\UMizoV.ini")
                 txtADia.Text = sr.ReadLine
                 txtAD.Text = sr.ReadLine
                 txtZKirikomi.Text = sr.ReadLine
@@ -648,6 +661,7 @@ Public Class FormUMizoV
                 txtFileSiage.Text = sr.ReadLine
                 txtFileCheck.Text = sr.ReadLine
                 sr.Close()
+                End Using
             End If
             ' English captions replace the designer's Japanese text only when English is set.
             If English Then
@@ -734,6 +748,7 @@ Public Class FormUMizoV
             Exit Sub
         End If
         fgc.ShowDialog()
+        fgc.Dispose()
     End Sub
 
     Private Sub BtnDispA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispA.Click
@@ -761,6 +776,7 @@ Public Class FormUMizoV
             Exit Sub
         End If
         fgc.ShowDialog()
+        fgc.Dispose()
     End Sub
 
     Private Sub BtnDispS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispS.Click
@@ -788,6 +804,7 @@ Public Class FormUMizoV
             Exit Sub
         End If
         fgc.ShowDialog()
+        fgc.Dispose()
     End Sub
 
     ''' <summary>
@@ -945,6 +962,7 @@ Public Class FormUMizoV
         End If
         ft.LblFile.Text = txtFileAra.Text
         ft.ShowDialog()
+        ft.Dispose()
 
     End Sub
 
@@ -974,6 +992,7 @@ Public Class FormUMizoV
         End If
         ft.LblFile.Text = txtFileSiage.Text
         ft.ShowDialog()
+        ft.Dispose()
 
     End Sub
 
