@@ -18,7 +18,7 @@ Module NcPlot
         NcPos(1) = x : NcPos(2) = y : NcPos(3) = z
     End Sub
 
-    ' NC の1行を読む。% と ( ) の行は飛ばす。読めない語があれば False
+    ' NC の1行を読む。% と ( ) の行は飛ばす。数はカルチャーによらず小数点「.」で読む。読めない語があれば False
     Friend Function NcStep(ByVal s As String) As Boolean
         NcMove = False : NcIJ = False : NcI = 0 : NcJ = 0
         s = Trim(s)
@@ -38,7 +38,7 @@ Module NcPlot
                 j += 1
             Loop
             Dim v As Double
-            If Not Double.TryParse(s.Substring(k + 1, j - k - 1), v) Then Return False
+            If Not Double.TryParse(s.Substring(k + 1, j - k - 1), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, v) Then Return False
             Select Case c
                 Case "G"c
                     Select Case v
