@@ -205,6 +205,68 @@ Public Class BasePlaneFormTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub HeightListFaultsStopBeforeAnyFileIsWritten()
+        Dim tm As Timer = CloseMessages()
+        Dim ini As String = Path.Combine(Application.StartupPath, "KijunMenK2.ini")
+        Try
+            ' どの高さも取り代より下にない → プログラムを書かない
+            Dim d As String = Start(New FormKijunMenK2, K.Replace("txtTorisiro=3", "txtTorisiro=0.5"))
+            Assert.Equal("取り代より低い切削高さがありません。", Messages.Last())
+            Assert.Empty(Directory.GetFiles(d))
+            ' マイナスの高さが1行だけ
+            Messages.Clear()
+            Dim f As New FormKijunMenK2
+            d = Start(f, K.Replace("txtList=5|2.5|1|0.5", "txtList=-1"))
+            Assert.Equal({"切削高さリストは、同じ高さが無いように、高い順に並べて下さい。また、マイナス値は入力できません。"}, Messages)
+            Assert.Empty(Directory.GetFiles(d))
+            ' 数でない行のまま閉じても、前の .ini は残る
+            f.Close()
+            Dim before As String() = File.ReadAllLines(ini)
+            f = New FormKijunMenK2
+            f.Show()
+            Fill(f, "txtList=5|abc")
+            f.Close()
+            Assert.Equal(before, File.ReadAllLines(ini))
+        Finally
+            Done(tm, "KijunMenK2.ini")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NonNumericFieldGivesMessageOnPreviewAndTime()
+        Dim tm As Timer = CloseMessages()
+        Try
+            Dim f As New FormKijunMenVK2
+            f.Show()
+            Fill(f, K.Replace("txtFeed=300", "txtFeed=abc") & ";txtDir=" & NewDir())
+            Press(f, "BtnDispA")
+            Press(f, "BtnTimeS")
+            Assert.Equal(2, Messages.Count)
+        Finally
+            Done(tm, "KijunMenVK2.ini")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CommaCultureStillWritesPeriodsThatThePreviewReads()
+        Dim old As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Dim tm As Timer = CloseMessages()
+        Try
+            Dim f As New FormKijunMen
+            Dim d As String = Start(f, P)
+            ProductFiles(d, "(Y INTERVAL")
+            Messages.Clear()
+            Assert.NotNull(Shown("FormGraphKijunMen", f, "BtnDispA"))
+            Assert.Empty(Messages)
+            Assert.Equal({"1012", "115 15 50 115 15 4", "1011", "115 15 4 -15 15 4"}, File.ReadAllLines(Path.Combine(Curdr, "File10")).Skip(2).Take(4))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = old
+            Done(tm, "KijunMen.ini")
+        End Try
+    End Sub
+
     ' ボタンを押し、開いた typeName のフォームを閉じて返す（開かなければ Nothing）
     Private Shared Function Shown(typeName As String, f As Form, button As String) As Form
         Dim seen As Form = Nothing

@@ -37,6 +37,34 @@ Public Class MainTests
     End Sub
 
     <Fact>
+    Public Sub SecondStartClosesAndLeavesParameterIniAlone()
+        Dim held As New Threading.ManualResetEvent(False), release As New Threading.ManualResetEvent(False)
+        Dim other As New Threading.Thread(Sub()
+                                               Dim m As New Threading.Mutex(True, "Teimen")
+                                               held.Set()
+                                               release.WaitOne()
+                                               m.ReleaseMutex()
+                                               m.Close()
+                                           End Sub)
+        other.Start()
+        held.WaitOne()
+        Dim t As Timer = CloseMessages()
+        Try
+            Curdr = Application.StartupPath
+            UseEditor = "other.exe"
+            Dim f As FormMain = OpenMain({"JAPANESE", "ON"})
+            Application.DoEvents()
+            Assert.Equal({"すでにアプリケーションが起動しています。"}, Messages)
+            Assert.True(f.IsDisposed)
+            Assert.Equal({"ed.exe", "1", "2", "3", "4", "5"}, File.ReadAllLines(Path.Combine(Application.StartupPath, "Parameter.ini")))
+        Finally
+            t.Stop()
+            release.Set()
+            other.Join()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MenuButtonsRefuseThroughTheLicenceStandIn()
         Dim f As FormMain = OpenMain({"JAPANESE", "ON"})
         Dim t As Timer = CloseMessages()
