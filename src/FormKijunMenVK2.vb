@@ -7,9 +7,10 @@ Public Class FormKijunMenVK2
     ''' <summary>
     ''' With chk 1 the height list is also re-parsed and validated, which generation needs. The
     ''' display and time buttons pass 0 and skip that check. Non-numeric text makes CDbl or CInt
-    ''' throw instead of returning False.
+    ''' throw, which is caught here, shown, and returns False.
     ''' </summary>
     Private Function analysis(ByVal chk As Integer) As Boolean
+        Try
         ' 入力チェックと、データ数値変換と、フォルダー／ファイル名の作成を行う。
         If txtZrapid.Text = "" Or txtPich.Text = "" Or txtMaxPich.Text = "" Or txtDia.Text = "" _
            Or txtFeed.Text = "" Or txtSpeed.Text = "" Or txtFeedS.Text = "" Or txtSpeedS.Text = "" _
@@ -126,9 +127,14 @@ Public Class FormKijunMenVK2
         ' 限界域の設定
         Imono = New Box(Xmin, Ymin, Xmax, Ymax)
         Return True
+        Catch ex As Exception
+            MsgBox(ex.Message)
+            Return False
+        End Try
     End Function
 
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click
+        Dim OldCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Try
             Dim cnt As Integer ' 外周の数、仕上げの回数
             Dim cntX As Integer ' 荒取りのX間隔
@@ -186,8 +192,17 @@ Public Class FormKijunMenVK2
                     Exit For
                 End If
             Next
+            If i = 0 Then
+                If English Then
+                    MsgBox("There is no Cutting Height below the Cutting Volume.", MsgBoxStyle.OkOnly, "Error!")
+                Else
+                    MsgBox("取り代より低い切削高さがありません。", MsgBoxStyle.OkOnly, "エラー！")
+                End If
+                Exit Sub
+            End If
             ' Shows the computed spacing, so it can be compared with Pich and MaxPich.
             Label29.Text = Format(PitchX, "0.000")
+            System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
 
             Dim str10 As String
             ' This comment line goes into each program and lists the levels cut, e.g. "( Z5.0 Z3.0
@@ -418,6 +433,8 @@ Public Class FormKijunMenVK2
             ' Files are written in the order check, roughing, finish. If a later write fails, the
             ' files already closed stay on disk, and the exception message is the only report.
             MsgBox(ex.Message)
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = OldCulture
         End Try
     End Sub
     Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
@@ -434,6 +451,16 @@ Public Class FormKijunMenVK2
         Try
             Dim i As Integer
             Dim line As String
+            ' 切削高さ　リスト
+            ListNo = 0
+            MultiList = txtList.Lines
+            For Each line In MultiList
+                If Trim(line) = "" Then
+                    Exit For
+                End If
+                ListNo = ListNo + 1
+                CutList(ListNo) = CDbl(Trim(line))
+            Next
 
             ' Line order here must match FormSlide_Load exactly: the thirteen values, the G92
             ' flag, the folder and three file names, the height count, then the heights.
@@ -460,16 +487,6 @@ Public Class FormKijunMenVK2
             sw.WriteLine(txtFileAra.Text)        ' 荒取りファイル名
             sw.WriteLine(txtFileSiage.Text)     ' 仕上げファイル名
             sw.WriteLine(txtFileCheck.Text)     ' 確認ファイル名
-            ' 切削高さ　リスト
-            ListNo = 0
-            MultiList = txtList.Lines
-            For Each line In MultiList
-                If Trim(line) = "" Then
-                    Exit For
-                End If
-                ListNo = ListNo + 1
-                CutList(ListNo) = CDbl(Trim(line))
-            Next
             sw.WriteLine(ListNo)
             For i = 1 To ListNo
                 line = CutList(i).ToString
@@ -494,7 +511,7 @@ Public Class FormKijunMenVK2
         Try
             If (IO.File.Exists(Curdr & "\KijunMenVK2.ini") = True) Then
 
-                Dim sr As StreamReader = New StreamReader(Curdr & "\KijunMenVK2.ini")
+                Using sr As StreamReader = New StreamReader(Curdr & "\KijunMenVK2.ini")
                 txtDia.Text = sr.ReadLine
                 txtPich.Text = sr.ReadLine
                 txtMaxPich.Text = sr.ReadLine
@@ -531,6 +548,7 @@ Public Class FormKijunMenVK2
                     End If
                 Next
                 sr.Close()
+                End Using
             End If
             ' The English labels are applied even when no ini file exists.
             If English Then
@@ -612,6 +630,7 @@ Public Class FormKijunMenVK2
             Return
         End If
         Fmn1.ShowDialog()
+        Fmn1.Dispose()
     End Sub
     Private Sub BtnDispA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispA.Click
         Dim Fmn1 As New FormGraphKeyMizo()
@@ -635,6 +654,7 @@ Public Class FormKijunMenVK2
             Return
         End If
         Fmn1.ShowDialog()
+        Fmn1.Dispose()
     End Sub
     Private Sub BtnDispS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispS.Click
         Dim Fmn1 As New FormGraphKeyMizo()
@@ -658,6 +678,7 @@ Public Class FormKijunMenVK2
             Return
         End If
         Fmn1.ShowDialog()
+        Fmn1.Dispose()
     End Sub
 
     Private Sub btnDelXY_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelXY.Click
@@ -670,7 +691,11 @@ Public Class FormKijunMenVK2
     End Sub
 
     Private Sub btnList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnList.Click
-        chkList()
+        Try
+            chkList()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
     End Sub
     Private Function chkList() As Boolean
         Dim i, k As Integer
@@ -697,8 +722,8 @@ Public Class FormKijunMenVK2
         End If
         ' Each entry must be strictly lower than the one before it and not negative. An empty list
         ' skips this loop and returns True.
-        For i = 1 To ListNo - 1
-            If CutList(i) <= CutList(i + 1) Or CutList(i + 1) < 0 Then
+        For i = 1 To ListNo
+            If (i < ListNo AndAlso CutList(i) <= CutList(i + 1)) Or CutList(i) < 0 Then
                 If English Then
                     MsgBox("Cutting Height List need to Decrese, and No same Line, no Minus value.")
                 Else
@@ -788,6 +813,7 @@ Public Class FormKijunMenVK2
         End If
         Fmn.LblFile.Text = txtFileAra.Text
         Fmn.ShowDialog()
+        Fmn.Dispose()
     End Sub
     Private Sub BtnTimeS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeS.Click
         Dim Fmn As New FormNcTime()
@@ -814,6 +840,7 @@ Public Class FormKijunMenVK2
         End If
         Fmn.LblFile.Text = txtFileSiage.Text
         Fmn.ShowDialog()
+        Fmn.Dispose()
     End Sub
 
 End Class
