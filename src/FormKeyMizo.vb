@@ -320,7 +320,7 @@ Public Class FormKeyMizo
             FileW.WriteLine("M03")
 
             Dim ZA As Double = -FukasaA
-            Dim Iaa As Integer = 0
+            Dim ZDown As Integer = 0
             ' This is the check height. Its value matches the Z10.0 shown on the form beside the
             ' check file name.
             Dim ZR As Double = 10
@@ -333,13 +333,13 @@ Public Class FormKeyMizo
                 ' Only the first cut slot of the check program plunges to full depth. It then
                 ' stops at M01 and restarts the spindle with M03. It then feeds up to Z10. Later
                 ' slots only rapid to Z10, so their contours are traced above the work.
-                If Iaa = 0 Then
+                If ZDown = 0 Then
                     FileW.WriteLine("G00Z" & Format(G01Mode - ZKirikomi, "0.000"))
                     FileW.WriteLine("G01Z" & Format(ZA, "0.000"))
                     FileW.WriteLine("M01")
                     FileW.WriteLine("M03")
                     FileW.WriteLine("G01Z" & Format(ZR, "0.000"))
-                    Iaa = 1
+                    ZDown = 1
                 Else
                     FileW.WriteLine("G00Z" & Format(ZR, "0.000"))
                 End If
@@ -360,13 +360,13 @@ Public Class FormKeyMizo
 
                 FileW.WriteLine("( ----- NO.2 ----- )")
                 FileW.WriteLine("G00X" & Format(X4, "0.000") & "Y" & Format(Xjiku, "0.000"))
-                If Iaa = 0 Then
+                If ZDown = 0 Then
                     FileW.WriteLine("G00Z" & Format(G01Mode - ZKirikomi, "0.000"))
                     FileW.WriteLine("G01Z" & Format(ZA, "0.000"))
                     FileW.WriteLine("M01")
                     FileW.WriteLine("M03")
                     FileW.WriteLine("G01Z" & Format(ZR, "0.000"))
-                    Iaa = 1
+                    ZDown = 1
                 Else
                     FileW.WriteLine("G00Z" & Format(ZR, "0.000"))
                 End If
@@ -384,13 +384,13 @@ Public Class FormKeyMizo
 
                 FileW.WriteLine("( ----- NO.3 ----- )")
                 FileW.WriteLine("G00X" & Format(Yjiku, "0.000") & "Y" & Format(Y1, "0.000"))
-                If Iaa = 0 Then
+                If ZDown = 0 Then
                     FileW.WriteLine("G00Z" & Format(G01Mode - ZKirikomi, "0.000"))
                     FileW.WriteLine("G01Z" & Format(ZA, "0.000"))
                     FileW.WriteLine("M01")
                     FileW.WriteLine("M03")
                     FileW.WriteLine("G01Z" & Format(ZR, "0.000"))
-                    Iaa = 1
+                    ZDown = 1
                 Else
                     FileW.WriteLine("G00Z" & Format(ZR, "0.000"))
                 End If
@@ -408,13 +408,13 @@ Public Class FormKeyMizo
 
                 FileW.WriteLine("( ----- NO.4 ----- )")
                 FileW.WriteLine("G00X" & Format(Yjiku, "0.000") & "Y" & Format(Y4, "0.000"))
-                If Iaa = 0 Then
+                If ZDown = 0 Then
                     FileW.WriteLine("G00Z" & Format(G01Mode - ZKirikomi, "0.000"))
                     FileW.WriteLine("G01Z" & Format(ZA, "0.000"))
                     FileW.WriteLine("M01")
                     FileW.WriteLine("M03")
                     FileW.WriteLine("G01Z" & Format(ZR, "0.000"))
-                    Iaa = 1
+                    ZDown = 1
                 Else
                     FileW.WriteLine("G00Z" & Format(ZR, "0.000"))
                 End If
@@ -568,7 +568,7 @@ Public Class FormKeyMizo
             '           仕上げ
             '*************************************************
             Dim Fil As New StreamWriter(FilePath2)
-            Dim Iaaz As Integer
+            Dim n As Integer
 
             Fil.WriteLine("%")
             Fil.WriteLine("(KEYWAY FINISH -OFFSET G41)")
@@ -595,7 +595,7 @@ Public Class FormKeyMizo
                 Fil.WriteLine("G01Z" & Format(ZA, "0.000"))
                 ' Every lap repeats the same contour at the same depth, with G41 applied again
                 ' each time. SKaisu > 0 guarantees at least one lap.
-                For Iaaz = 1 To SKaisu
+                For n = 1 To SKaisu
                     Fil.WriteLine("G41G01Y" & Format(Xjiku - Haba2, "0.000") & "D" & Format(OfsSD, "0"))
                     Fil.WriteLine("G01X" & Format(X2, "0.000"))
                     Fil.WriteLine("G01Y" & Format(Xjiku + Haba2, "0.000"))
@@ -610,7 +610,7 @@ Public Class FormKeyMizo
                 Fil.WriteLine("G00X" & Format(X4, "0.000") & "Y" & Format(Xjiku, "0.000"))
                 Fil.WriteLine("G00Z" & Format(ZA + G01Mode, "0.000"))
                 Fil.WriteLine("G01Z" & Format(ZA, "0.000"))
-                For Iaaz = 1 To SKaisu
+                For n = 1 To SKaisu
                     Fil.WriteLine("G41G01Y" & Format(Xjiku + Haba2, "0.000") & "D" & Format(OfsSD, "0"))
                     Fil.WriteLine("G01X" & Format(X3, "0.000"))
                     Fil.WriteLine("G01Y" & Format(Xjiku - Haba2, "0.000"))
@@ -625,7 +625,7 @@ Public Class FormKeyMizo
                 Fil.WriteLine("G00X" & Format(Yjiku, "0.000") & "Y" & Format(Y1, "0.000"))
                 Fil.WriteLine("G00Z" & Format(ZA + G01Mode, "0.000"))
                 Fil.WriteLine("G01Z" & Format(ZA, "0.000"))
-                For Iaaz = 1 To SKaisu
+                For n = 1 To SKaisu
                     Fil.WriteLine("G41G01X" & Format(Yjiku + Haba2, "0.000") & "D" & Format(OfsSD, "0"))
                     Fil.WriteLine("G01Y" & Format(Y2, "0.000"))
                     Fil.WriteLine("G01X" & Format(Yjiku - Haba2, "0.000"))
@@ -640,7 +640,7 @@ Public Class FormKeyMizo
                 Fil.WriteLine("G00X" & Format(Yjiku, "0.000") & "Y" & Format(Y4, "0.000"))
                 Fil.WriteLine("G00Z" & Format(ZA + G01Mode, "0.000"))
                 Fil.WriteLine("G01Z" & Format(ZA, "0.000"))
-                For Iaaz = 1 To SKaisu
+                For n = 1 To SKaisu
                     Fil.WriteLine("G41G01X" & Format(Yjiku - Haba2, "0.000") & "D" & Format(OfsSD, "0"))
                     Fil.WriteLine("G01Y" & Format(Y3, "0.000"))
                     Fil.WriteLine("G01X" & Format(Yjiku + Haba2, "0.000"))

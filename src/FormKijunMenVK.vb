@@ -165,7 +165,7 @@ Public Class FormKijunMenVK
            Dim mY1 As Double = Ymin
            Dim mY2 As Double = Ymax
            Dim Z2 As Double  'Z
-           Dim Var3 As String  'Ｚ高さ変数欄
+           Dim strZ As String  'Ｚ高さ変数欄
            Dim ts, ts2 As System.IO.StreamWriter
 
            'For 2WAY 
@@ -205,11 +205,11 @@ Public Class FormKijunMenVK
             Label29.Text = Format(X1, "0.000")
             System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.InvariantCulture
 
-            Var3 = "("
+            strZ = "("
             For i = No To ListNo
-                Var3 = Var3 & " " & "Z" & Format(CutList(i), "0.0")
+                strZ = strZ & " " & "Z" & Format(CutList(i), "0.0")
             Next
-            Var3 = Var3 & " )"
+            strZ = strZ & " )"
 
             'Check File
             ts = New System.IO.StreamWriter(FilePath3)
@@ -229,7 +229,7 @@ Public Class FormKijunMenVK
             ts.WriteLine("S" & Format(Speed, "0"))
             ts.WriteLine("F" & Format(Feed, "0"))
             ts.WriteLine("M03")
-            ts.WriteLine(Var3)
+            ts.WriteLine(strZ)
 
             X2 = Xmin
             ts.WriteLine("G00X" & Format(X2, "0.000") & "Y" & Format(mY1, "0.000"))
@@ -292,7 +292,7 @@ Public Class FormKijunMenVK
             ts.WriteLine("M03")
 
             'ベース切削
-            ts.WriteLine(Var3)
+            ts.WriteLine(strZ)
 
             For i = No To ListNo  'No=切削リストのスタート
 

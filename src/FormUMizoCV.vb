@@ -230,8 +230,8 @@ Public Class FormUMizoCV
             Zdepth = -FukasaA
             Dim X, Z, Rout1, Yin1, Yout As Double
             Dim Rin1, R, IValue As Double
-            Dim SuperCnt As Integer
-            SuperCnt = 0
+            Dim ZDown As Integer
+            ZDown = 0
             ' The check path height is fixed at Z 10, matching the form label. It does not follow
             ' RapidZ or the depth fields.
             Z = 10
@@ -267,9 +267,9 @@ Public Class FormUMizoCV
 
                     Sw.WriteLine("G00X" & Format(Yin1, "0.000") & "Y" & Format(Rout1, "0.000"))
                     ' Only the first active slot plunges to full rough depth and stops on M01.
-                    ' Every slot's outline is then traced at Z 10, and SuperCnt keeps later slots
+                    ' Every slot's outline is then traced at Z 10, and ZDown keeps later slots
                     ' from plunging again.
-                    If SuperCnt = 0 Then
+                    If ZDown = 0 Then
                         ' G01Mode - ZKirikomi is the feed start height above the first rough
                         ' level. The rough file uses the same height (Z + G01Mode with Z =
                         ' -ZKirikomi).
@@ -280,7 +280,7 @@ Public Class FormUMizoCV
                         ' feeds back up to Z 10.
                         Sw.WriteLine("M03")
                         Sw.WriteLine("G01Z" & Format(Z, "0.000"))
-                        SuperCnt = 1
+                        ZDown = 1
                     Else
                         Sw.WriteLine("G00Z" & Format(Z, "0.000"))
                     End If

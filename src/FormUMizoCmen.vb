@@ -273,9 +273,9 @@ Public Class FormUMizoCmen
 
             ' The files are written in the order check, roughing, finish. An exception part way
             ' through leaves the earlier files written and goes to the Catch message.
-            Dim gGgg As Integer
-            Dim sSs As Integer
-            Dim dDd As Integer
+            Dim i As Integer
+            Dim ZDown As Integer
+            Dim n As Integer
             Dim l2 As Double
             Dim ZLast As Double
             Dim ZM As Double
@@ -312,17 +312,17 @@ Public Class FormUMizoCmen
             Ssw3.WriteLine("M03")
             ZLast = -FukasaA
             l2 = Haba / 2       ' 係数として幅の半分を作っておく。
-            sSs = 0
+            ZDown = 0
             ' Fixed check height for every contour in the check file.
             ZM = 10.0#
-            For gGgg = 1 To 8   ' 各項目のチェック
+            For i = 1 To 8   ' 各項目のチェック
                 ' The section marker is written for every slot number, enabled or not.
-                Ssw3.WriteLine("(----------- NO. " & Format(gGgg, "0") & " -----------)")
-                If Umizo(gGgg) = 1 Then
+                Ssw3.WriteLine("(----------- NO. " & Format(i, "0") & " -----------)")
+                If Umizo(i) = 1 Then
                     ' Slots 1-4 lie on the right and open toward +X, from Rout in to Rin. Slots
                     ' 5-8 mirror them on the left, from Lout in to Lin, and take Y4 down to Y1
-                    ' through YValue(9 - gGgg).
-                    If gGgg < 5 Then ' 逆側の配列も考慮する (1-4)
+                    ' through YValue(9 - i).
+                    If i < 5 Then ' 逆側の配列も考慮する (1-4)
                         ' Point where the chamfer meets the slot wall, Cmen inside the edge.
                         RR = Rout - Cmen
                         ' The start point is one roughing cutter diameter outside the edge, so G41
@@ -330,7 +330,7 @@ Public Class FormUMizoCmen
                         ACorner1X = Rout + CutAD
                         ACorner11X = Rout + 10
                         ACorner2X = Rin + l2
-                        YY = YValue(gGgg)
+                        YY = YValue(i)
                         ACorner12X = YY + l2
                         SCorner12X = YY - l2
                         ' ACorner12X, SCorner12X, SCorner1X and SCorner11X hold Y values. The
@@ -347,7 +347,7 @@ Public Class FormUMizoCmen
                         ACorner1X = Lout - CutAD
                         ACorner11X = Lout - 10
                         ACorner2X = Lin - l2
-                        YY = YValue(9 - gGgg)
+                        YY = YValue(9 - i)
                         ACorner12X = YY - l2
                         SCorner12X = YY + l2
                         SCorner11X = SCorner12X + Cmen + 10
@@ -361,7 +361,7 @@ Public Class FormUMizoCmen
                     ' Only the first enabled slot feeds down to full roughing depth, stops on M01,
                     ' restarts the spindle and rises to Z10. Every contour, this one included, is
                     ' then traced at Z10, matching the "Z10.0" label on the form.
-                    If sSs = 0 Then ' Ｚの下げ止まり
+                    If ZDown = 0 Then ' Ｚの下げ止まり
                         ' Rapid to G01Mode above the first roughing level, then feed to full
                         ' depth. Example: G01Mode 1 and ZKirikomi 2 give a rapid to Z-1.
                         Ssw3.WriteLine("G00Z" & Format(G01Mode - ZKirikomi, "0.000"))
@@ -369,7 +369,7 @@ Public Class FormUMizoCmen
                         Ssw3.WriteLine("M01")
                         Ssw3.WriteLine("M03")
                         Ssw3.WriteLine("G01Z" & Format(ZM, "0.000"))
-                        sSs = 1
+                        ZDown = 1
                     Else
                         Ssw3.WriteLine("G00Z" & Format(ZM, "0.000"))
                     End If
@@ -386,7 +386,7 @@ Public Class FormUMizoCmen
                     Ssw3.WriteLine("G40G01X" & Format(ACorner1X, "0.000") & "Y" & Format(YY, "0.000"))
                     Ssw3.WriteLine("G00Z" & Format(RapidZ, "0.000"))
                 End If
-            Next gGgg
+            Next i
             ' Return to X0 Y0 at RapidZ, then stop the spindle and end the program.
             Ssw3.WriteLine("G00X0Y0")
             Ssw3.WriteLine("M05")
@@ -413,15 +413,15 @@ Public Class FormUMizoCmen
             Ssw.WriteLine("M03")
             ZLast = -FukasaA
             l2 = Haba / 2       ' 係数として幅の半分を作っておく。
-            For gGgg = 1 To 8   ' 各項目のチェック
-                Ssw.WriteLine("(----------- NO. " & Format(gGgg, "0") & " -----------)")
-                If Umizo(gGgg) = 1 Then
-                    If gGgg < 5 Then ' 逆側の配列も考慮する (1-4)
+            For i = 1 To 8   ' 各項目のチェック
+                Ssw.WriteLine("(----------- NO. " & Format(i, "0") & " -----------)")
+                If Umizo(i) = 1 Then
+                    If i < 5 Then ' 逆側の配列も考慮する (1-4)
                         RR = Rout - Cmen
                         ACorner1X = Rout + CutAD
                         ACorner11X = Rout + 10
                         ACorner2X = Rin + l2
-                        YY = YValue(gGgg)
+                        YY = YValue(i)
                         ACorner12X = YY + l2
                         SCorner12X = YY - l2
                         SCorner1X = ACorner12X + Cmen + 10
@@ -432,7 +432,7 @@ Public Class FormUMizoCmen
                         ACorner1X = Lout - CutAD
                         ACorner11X = Lout - 10
                         ACorner2X = Lin - l2
-                        YY = YValue(9 - gGgg)
+                        YY = YValue(9 - i)
                         ACorner12X = YY - l2
                         SCorner12X = YY + l2
                         SCorner11X = SCorner12X + Cmen + 10
@@ -476,7 +476,7 @@ Public Class FormUMizoCmen
                     ' Retract to RapidZ before the X Y move to the next slot's start.
                     Ssw.WriteLine("G00Z" & Format(RapidZ, "0.000"))
                 End If
-            Next gGgg
+            Next i
             Ssw.WriteLine("G00X0Y0")
             Ssw.WriteLine("M05")
             Ssw.WriteLine("M02")
@@ -502,15 +502,15 @@ Public Class FormUMizoCmen
             Ssw2.WriteLine("M03")
             ZLast = -FukasaS
             l2 = Haba / 2       ' 係数として幅の半分を作っておく。
-            For gGgg = 1 To 8   ' 各項目のチェック
-                Ssw2.WriteLine("(----------- NO. " & Format(gGgg, "0") & " -----------)")
-                If Umizo(gGgg) = 1 Then
-                    If gGgg < 5 Then ' 逆側の配列も考慮する (1-4)
+            For i = 1 To 8   ' 各項目のチェック
+                Ssw2.WriteLine("(----------- NO. " & Format(i, "0") & " -----------)")
+                If Umizo(i) = 1 Then
+                    If i < 5 Then ' 逆側の配列も考慮する (1-4)
                         RR = Rout - Cmen
                         ACorner1X = Rout + CutAD
                         ACorner11X = Rout + 10
                         ACorner2X = Rin + l2
-                        YY = YValue(gGgg)
+                        YY = YValue(i)
                         ACorner12X = YY + l2
                         SCorner12X = YY - l2
                         SCorner1X = ACorner12X + Cmen + 10
@@ -521,7 +521,7 @@ Public Class FormUMizoCmen
                         ACorner1X = Lout - CutAD
                         ACorner11X = Lout - 10
                         ACorner2X = Lin - l2
-                        YY = YValue(9 - gGgg)
+                        YY = YValue(9 - i)
                         ACorner12X = YY - l2
                         SCorner12X = YY + l2
                         SCorner11X = SCorner12X + Cmen + 10
@@ -535,7 +535,7 @@ Public Class FormUMizoCmen
                     Ssw2.WriteLine("G01Z" & Format(ZLast, "0.000"))
                     ' analysis rejects SKaisu below 1, so each enabled slot gets at least one
                     ' finishing contour.
-                    For dDd = 1 To SKaisu
+                    For n = 1 To SKaisu
                         Ssw2.WriteLine("G41G01X" & Format(ACorner11X, "0.000") & "Y" & Format(SCorner1X, "0.000") & "D" & Format(OfsSD, "0"))
                         Ssw2.WriteLine("G01X" & Format(RR, "0.000") & "Y" & Format(ACorner12X, "0.000"))
                         Ssw2.WriteLine("G01X" & Format(ACorner2X, "0.000"))
@@ -543,10 +543,10 @@ Public Class FormUMizoCmen
                         Ssw2.WriteLine("G01X" & Format(RR, "0.000"))
                         Ssw2.WriteLine("G01X" & Format(ACorner11X, "0.000") & "Y" & Format(SCorner11X, "0.000"))
                         Ssw2.WriteLine("G40G01X" & Format(ACorner1X, "0.000") & "Y" & Format(YY, "0.000"))
-                    Next dDd
+                    Next n
                     Ssw2.WriteLine("G00Z" & Format(RapidZ, "0.000"))
                 End If
-            Next gGgg
+            Next i
             Ssw2.WriteLine("G00X0Y0")
             Ssw2.WriteLine("M05")
             Ssw2.WriteLine("M02")
@@ -581,41 +581,41 @@ Public Class FormUMizoCmen
         Try
             ' The 29 lines are written in a fixed order that FormSlide_Load reads back line by
             ' line. Adding, removing or reordering a field must change both places together.
-            Dim sSs As New StreamWriter(Curdr & "\UMizoCmen.ini")
-            sSs.WriteLine(txtADia.Text)
-            sSs.WriteLine(txtAD.Text)
-            sSs.WriteLine(txtZKirikomi.Text)
-            sSs.WriteLine(txtAFeed.Text)
-            sSs.WriteLine(txtASpeed.Text)
-            sSs.WriteLine(txtSDia.Text)
-            sSs.WriteLine(txtSD.Text)
-            sSs.WriteLine(txtSKaisu.Text)
-            sSs.WriteLine(txtSFeed.Text)
-            sSs.WriteLine(txtSSpeed.Text)
-            sSs.WriteLine(txtZrapid.Text)
-            sSs.WriteLine(txtCmen.Text)
-            sSs.WriteLine(txtHaba.Text)
-            sSs.WriteLine(txtFukasaA.Text)
-            sSs.WriteLine(txtFukasaS.Text)
-            sSs.WriteLine(txtG01Mode.Text)
-            sSs.WriteLine(txtLOut.Text)
-            sSs.WriteLine(txtLIn.Text)
-            sSs.WriteLine(txtRIn.Text)
-            sSs.WriteLine(txtROut.Text)
-            sSs.WriteLine(txtY1.Text)
-            sSs.WriteLine(txtY2.Text)
-            sSs.WriteLine(txtY3.Text)
-            sSs.WriteLine(txtY4.Text)
+            Dim sw As New StreamWriter(Curdr & "\UMizoCmen.ini")
+            sw.WriteLine(txtADia.Text)
+            sw.WriteLine(txtAD.Text)
+            sw.WriteLine(txtZKirikomi.Text)
+            sw.WriteLine(txtAFeed.Text)
+            sw.WriteLine(txtASpeed.Text)
+            sw.WriteLine(txtSDia.Text)
+            sw.WriteLine(txtSD.Text)
+            sw.WriteLine(txtSKaisu.Text)
+            sw.WriteLine(txtSFeed.Text)
+            sw.WriteLine(txtSSpeed.Text)
+            sw.WriteLine(txtZrapid.Text)
+            sw.WriteLine(txtCmen.Text)
+            sw.WriteLine(txtHaba.Text)
+            sw.WriteLine(txtFukasaA.Text)
+            sw.WriteLine(txtFukasaS.Text)
+            sw.WriteLine(txtG01Mode.Text)
+            sw.WriteLine(txtLOut.Text)
+            sw.WriteLine(txtLIn.Text)
+            sw.WriteLine(txtRIn.Text)
+            sw.WriteLine(txtROut.Text)
+            sw.WriteLine(txtY1.Text)
+            sw.WriteLine(txtY2.Text)
+            sw.WriteLine(txtY3.Text)
+            sw.WriteLine(txtY4.Text)
             If RdoBtnYes.Checked Then
-                sSs.WriteLine("1")
+                sw.WriteLine("1")
             Else
-                sSs.WriteLine("0")
+                sw.WriteLine("0")
             End If
-            sSs.WriteLine(txtDir.Text)
-            sSs.WriteLine(txtFileAra.Text)
-            sSs.WriteLine(txtFileSiage.Text)
-            sSs.WriteLine(txtFileCheck.Text)
-            sSs.Close()
+            sw.WriteLine(txtDir.Text)
+            sw.WriteLine(txtFileAra.Text)
+            sw.WriteLine(txtFileSiage.Text)
+            sw.WriteLine(txtFileCheck.Text)
+            sw.Close()
         Catch ex As Exception
             If English Then
                 MsgBox(Curdr & "\UMizoCmen.ini file is can't Write." & vbCrLf & ex.Message, , "Error!")
@@ -632,43 +632,43 @@ Public Class FormUMizoCmen
             If System.IO.File.Exists(Curdr & "\UMizoCmen.ini") Then
                 ' Reads the lines in the order FormSlide_FormClosing writes them. A short file
                 ' yields Nothing for the missing lines, which leaves those boxes empty.
-                Using sSs As New StreamReader(Curdr & "\UMizoCmen.ini")
-                txtADia.Text = sSs.ReadLine
-                txtAD.Text = sSs.ReadLine
-                txtZKirikomi.Text = sSs.ReadLine
-                txtAFeed.Text = sSs.ReadLine
-                txtASpeed.Text = sSs.ReadLine
-                txtSDia.Text = sSs.ReadLine
-                txtSD.Text = sSs.ReadLine
-                txtSKaisu.Text = sSs.ReadLine
-                txtSFeed.Text = sSs.ReadLine
-                txtSSpeed.Text = sSs.ReadLine
-                txtZrapid.Text = sSs.ReadLine
-                txtCmen.Text = sSs.ReadLine
-                txtHaba.Text = sSs.ReadLine
-                txtFukasaA.Text = sSs.ReadLine
-                txtFukasaS.Text = sSs.ReadLine
-                txtG01Mode.Text = sSs.ReadLine
-                txtLOut.Text = sSs.ReadLine
-                txtLIn.Text = sSs.ReadLine
-                txtRIn.Text = sSs.ReadLine
-                txtROut.Text = sSs.ReadLine
-                txtY1.Text = sSs.ReadLine
-                txtY2.Text = sSs.ReadLine
-                txtY3.Text = sSs.ReadLine
-                txtY4.Text = sSs.ReadLine
+                Using sr As New StreamReader(Curdr & "\UMizoCmen.ini")
+                txtADia.Text = sr.ReadLine
+                txtAD.Text = sr.ReadLine
+                txtZKirikomi.Text = sr.ReadLine
+                txtAFeed.Text = sr.ReadLine
+                txtASpeed.Text = sr.ReadLine
+                txtSDia.Text = sr.ReadLine
+                txtSD.Text = sr.ReadLine
+                txtSKaisu.Text = sr.ReadLine
+                txtSFeed.Text = sr.ReadLine
+                txtSSpeed.Text = sr.ReadLine
+                txtZrapid.Text = sr.ReadLine
+                txtCmen.Text = sr.ReadLine
+                txtHaba.Text = sr.ReadLine
+                txtFukasaA.Text = sr.ReadLine
+                txtFukasaS.Text = sr.ReadLine
+                txtG01Mode.Text = sr.ReadLine
+                txtLOut.Text = sr.ReadLine
+                txtLIn.Text = sr.ReadLine
+                txtRIn.Text = sr.ReadLine
+                txtROut.Text = sr.ReadLine
+                txtY1.Text = sr.ReadLine
+                txtY2.Text = sr.ReadLine
+                txtY3.Text = sr.ReadLine
+                txtY4.Text = sr.ReadLine
                 ' Any value other than 1 selects No.
-                G92 = CInt(sSs.ReadLine)
+                G92 = CInt(sr.ReadLine)
                 If G92 = 1 Then
                     RdoBtnYes.Checked = True
                 Else
                     RdoBtnNo.Checked = True
                 End If
-                txtDir.Text = sSs.ReadLine
-                txtFileAra.Text = sSs.ReadLine
-                txtFileSiage.Text = sSs.ReadLine
-                txtFileCheck.Text = sSs.ReadLine
-                sSs.Close()
+                txtDir.Text = sr.ReadLine
+                txtFileAra.Text = sr.ReadLine
+                txtFileSiage.Text = sr.ReadLine
+                txtFileCheck.Text = sr.ReadLine
+                sr.Close()
                 End Using
             End If
             ' The English relabeling sits inside the same Try, so a read error in the ini file
