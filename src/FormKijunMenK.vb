@@ -8,8 +8,10 @@ Public Class FormKijunMenK
     Private FilePath3 As String
 
     Private Function analysis(ByVal chk As Integer) As Boolean
+        Try
         ' Every numeric field must be filled before any range check. With Option Strict Off, the
-        ' text is converted on assignment, so non-numeric text throws instead of returning False.
+        ' text is converted on assignment, so non-numeric text throws; the Catch below shows that
+        ' and returns False.
         If txtZrapid.Text = "" Or txtPich.Text = "" Or txtMaxPich.Text = "" Or txtDia.Text = "" Or txtFeed.Text = "" Or txtSpeed.Text = "" _
             Or txtFeedS.Text = "" Or txtSpeedS.Text = "" Or txtTorisiro.Text = "" Or txtXmin.Text = "" Or txtYmin.Text = "" _
             Or txtXmax.Text = "" Or txtYmax.Text = "" Then
@@ -108,16 +110,11 @@ Public Class FormKijunMenK
             Imono = New Box(Xmin, Ymin, Xmax, Ymax)
             Return True
         End If
-
-    End Function
-
-    Private Function analysisSafe(ByVal chk As Integer) As Boolean
-        Try
-            Return analysis(chk)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return False
         End Try
+
     End Function
 
     Private Sub btnExe_Click(sender As Object, e As EventArgs) Handles btnExe.Click
@@ -511,7 +508,7 @@ Public Class FormKijunMenK
 
     Private Sub BtnDispC_Click(sender As Object, e As EventArgs) Handles BtnDispC.Click
         Dim Frm As New FormGraphKeyMizo
-        If Not analysisSafe(0) Then Exit Sub
+        If Not analysis(0) Then Exit Sub
         If Not System.IO.File.Exists(FilePath3) Then
             If English Then
                 MessageBox.Show("There is no Check NC file.", "Confirmation") : Exit Sub
@@ -534,7 +531,7 @@ Public Class FormKijunMenK
     End Sub
     Private Sub BtnDispA_Click(sender As Object, e As EventArgs) Handles BtnDispA.Click
         Dim Frm As New FormGraphKeyMizo
-        If Not analysisSafe(0) Then Exit Sub
+        If Not analysis(0) Then Exit Sub
         If Not System.IO.File.Exists(FilePath) Then
             If English Then
                 MessageBox.Show("There is no Roughing NC file.", "Confirmation") : Exit Sub
@@ -557,7 +554,7 @@ Public Class FormKijunMenK
 
     Private Sub BtnDispS_Click(sender As Object, e As EventArgs) Handles BtnDispS.Click
         Dim Frm As New FormGraphKeyMizo
-        If Not analysisSafe(0) Then Exit Sub
+        If Not analysis(0) Then Exit Sub
         If Not System.IO.File.Exists(FilePath2) Then
             If English Then
                 MessageBox.Show("There is no Finish NC file.", "Confirmation") : Exit Sub
@@ -682,7 +679,7 @@ Public Class FormKijunMenK
 
     Private Sub BtnTimeA_Click(sender As Object, e As EventArgs) Handles BtnTimeA.Click
         Dim Frm As New FormNcTime
-        If Not analysisSafe(0) Then Exit Sub
+        If Not analysis(0) Then Exit Sub
         If Not System.IO.File.Exists(FilePath) Then
             If English Then
                 MessageBox.Show("There is no Roughing NC file.", "Confirmation") : Exit Sub
@@ -709,7 +706,7 @@ Public Class FormKijunMenK
 
     Private Sub BtnTimeS_Click(sender As Object, e As EventArgs) Handles BtnTimeS.Click
         Dim Frm As New FormNcTime
-        If Not analysisSafe(0) Then Exit Sub
+        If Not analysis(0) Then Exit Sub
         If Not System.IO.File.Exists(FilePath2) Then
             If English Then
                 MessageBox.Show("There is no Finish NC file.", "Confirmation") : Exit Sub
