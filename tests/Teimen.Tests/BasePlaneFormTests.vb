@@ -181,6 +181,23 @@ Public Class BasePlaneFormTests
     End Sub
 
     <Fact>
+    Public Sub KijunMenVK2OneColumnIntervalAndNoLevelBelowAllowance()
+        Dim tm As Timer = CloseMessages()
+        Try
+            ' Ｘ幅が平面ピッチの１倍と２倍の間：間隔はＸ幅
+            Dim d As String = Start(New FormKijunMenVK2, K.Replace("txtXmax=100", "txtXmax=7"))
+            Assert.Contains("(X INTERVAL 7.000)", Lines(d, "ara.nc"))
+            ' 取り代 0 より下の高さがない → プログラムを書かない
+            Messages.Clear()
+            d = Start(New FormKijunMenVK2, K.Replace("txtTorisiro=3", "txtTorisiro=0"))
+            Assert.Equal("取り代より低い切削高さがありません。", Messages.Last())
+            Assert.Empty(Directory.GetFiles(d))
+        Finally
+            Done(tm, "KijunMenVK2.ini")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SideCCutsEightSidesAtThreeLevels()
         RunForm(Of FormSideC)(SC, "SideC.ini", "txtX1",
             Sub(d)
